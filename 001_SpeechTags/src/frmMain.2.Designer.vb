@@ -1,0 +1,54 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents importNewPicsFromFolderBrowser As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripProgressBar1 As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents tmrResetStatus As System.Windows.Forms.Timer
+    Friend WithEvents TimerSpeechEnd As System.Windows.Forms.Timer
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents selectSearchFolderBrowser As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents ContextMenuStripAlbum As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItemRenameAlbum As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItemRemoveAlbum As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog
+    Friend WithEvents CloseAlbumToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImportFilesOpenFileDialog As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SplitContainerMain As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer4 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer5 As System.Windows.Forms.SplitContainer
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripButtonRemove As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents ToolStripMain As System.Windows.Forms.ToolStrip
+    Friend WithEvents SplitContainer7 As System.Windows.Forms.SplitContainer
+    Friend WithEvents ToolStrip3 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripButtonAnnotation As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButtonSearch As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButtonSpeechEnable As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButtonAddDeleteWords As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButtonPreferences As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButtonExit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SplitContainer6 As System.Windows.Forms.SplitContainer
+    Friend WithEvents ToolStrip2 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripDropDownButtonAlbumMenu As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents NewAlbumToolStripMenuItemNewAlbum1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RenameAlbumToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CloseAlbumToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RemoveAlbumToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveAllAlbumsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripDropDownButtonSortPhotos As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents SortByDateModifiedToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SortByFileNameToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SortByOriginalDateAndTimeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ReverseOrderToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripDropDownButtonImport As System.Windows.Forms.ToolStripDropDownButton
+End Class

@@ -1,0 +1,12 @@
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+
+#Region "Form Components"
+
+
+
+
+#End Region
+
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents CheckBoxSearchFolder As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents CheckBoxSearchAlbums As System.Windows.Forms.CheckBox
+    Friend WithEvents ButtonSearchAlbumsRefresh As System.Windows.Forms.Button
+    Friend WithEvents ButtonSearchAlbumsSelectNone As System.Windows.Forms.Button
+    Friend WithEvents ButtonSearchAlbumsSelectAll As System.Windows.Forms.Button
+    Friend WithEvents CheckedListBoxSearchAlbums As System.Windows.Forms.CheckedListBox
+    Friend WithEvents ButtonStartSearch As System.Windows.Forms.Button
+    Friend WithEvents CheckBoxCaptionSearch As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxFilenameSearch As System.Windows.Forms.CheckBox
+    Friend WithEvents FilenameSearchTB As System.Windows.Forms.TextBox
+    Friend WithEvents CaptionSearchTB As System.Windows.Forms.TextBox
+    Friend WithEvents SplitContainer8 As System.Windows.Forms.SplitContainer
+    Friend WithEvents ToolStrip4 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ThumbnailListView1 As Aurigma.GraphicsMill.WinControls.ThumbnailListView
+    Friend WithEvents ToolStripButtonFirst As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButtonPrevious As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButtonNext As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButtonLast As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButtonEdit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButtonPrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents LabelConf As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents ButtonACC As System.Windows.Forms.Button
+    Friend WithEvents GroupBoxAnnotButtons As System.Windows.Forms.GroupBox
+    Friend WithEvents ButtonACFN As System.Windows.Forms.Button
+    Friend WithEvents ButtonACCSearch As System.Windows.Forms.Button
+    Friend WithEvents ButtonACFNSearch As System.Windows.Forms.Button
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents ImagePrintDocument1 As Aurigma.GraphicsMill.WinControls.ImagePrintDocument
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents NextAlbumToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PreviousAlbumToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FirstAlbumToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LastAlbumToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents NextDateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PreviousDateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
