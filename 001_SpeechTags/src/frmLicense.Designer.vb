@@ -134,14 +134,14 @@ Partial Class frmLicense
         Me.LFile1.CPAlgorithmDrive = "0"
         Me.LFile1.DateFormat = "M/d/yyyy"
         Me.LFile1.EZTrial = True
-        Me.LFile1.LFOpenFlags = FENRALIX.SKLFOPENFLAGS.SKLOF_NONE
+        Me.LFile1.LFOpenFlags = FENRALIX.SKLFOPENFLAGS.CREATE_NORMAL
         Me.LFile1.LFPassword = "LICENSE_FILE_PASSWORD"
-        Me.LFile1.LFType = FENRALIX.SKLFTYPES.SKLF_PW_PROT
+        Me.LFile1.LFType = FENRALIX.SKLFTYPES.FILE
         Me.LFile1.Location = New System.Drawing.Point(32, 503)
         Me.LFile1.Name = "LFile1"
         Me.LFile1.SemPath = "C:\"
         Me.LFile1.SemPrefix = "sema"
-        Me.LFile1.SemType = FENRALIX.SKSEMTYPES.SKSEM_GLOB_DIR
+        Me.LFile1.SemType = FENRALIX.SKSEMTYPES.SEMFILE
         Me.LFile1.Size = New System.Drawing.Size(32, 32)
         Me.LFile1.TabIndex = 9
         Me.LFile1.TCRegKey2Seed = CType(186, Short)

@@ -80,8 +80,8 @@ Public Class frmLicense
 
         emsg = ""
 
-        Dim licID As Integer = LFile1.GetVarNum(FENRALIX.SKGETVARNUM.SKV_N_END_USER_ID) '(28)
-        Dim licPwd As String = LFile1.GetVarChar(FENRALIX.SKGETVARCHAR.SKV_C_ACTIVATE_PWORD) '(33)
+        Dim licID As Integer = LFile1.GetVarNum(FENRALIX.SKGETVARNUM.SK_VAR_LICENSEID) '(28)
+        Dim licPwd As String = LFile1.GetVarChar(FENRALIX.SKGETVARCHAR.SK_VAR_LICENSEPW) '(33)
 
         ' An ID of 0 or an empty password means activation never stored its values (see
         ' ButtonActivate_Click). The server is not contacted in that case.
@@ -142,7 +142,7 @@ Public Class frmLicense
             End
         End If
 
-        photoUpdatesLeft = LFile1.GetVarNum(FENRALIX.SKGETVARNUM.SKV_N_UPDATES_REMAIN)
+        photoUpdatesLeft = LFile1.GetVarNum(FENRALIX.SKGETVARNUM.SK_VAR_UDEF_NUM_1)
         LabelPhotosLeft.Text = photoUpdatesLeft
 
         ' Checked before the demo branch, so an expired file never reaches the clock or install
@@ -213,7 +213,7 @@ Public Class frmLicense
             photoUpdatesLeft = 0
         End If
         LabelPhotosLeft.Text = photoUpdatesLeft
-        LFile1.SetVarNum(FENRALIX.SKGETVARNUM.SKV_N_UPDATES_REMAIN, photoUpdatesLeft)
+        LFile1.SetVarNum(FENRALIX.SKGETVARNUM.SK_VAR_UDEF_NUM_1, photoUpdatesLeft)
     End Sub
 
     Private Sub LFile1_StatusChanged(ByVal startup As Boolean) Handles LFile1.StatusChanged
@@ -281,8 +281,8 @@ Public Class frmLicense
         ' Only result 31 is treated as success. The ID and password are stored only then, so
         ' LicenseCheck finds them on the next start.
         If (retCode = 31) Then
-            LFile1.SetVarNum(FENRALIX.SKGETVARNUM.SKV_N_END_USER_ID, licenseID)
-            LFile1.SetVarChar(FENRALIX.SKGETVARCHAR.SKV_C_ACTIVATE_PWORD, password)
+            LFile1.SetVarNum(FENRALIX.SKGETVARNUM.SK_VAR_LICENSEID, licenseID)
+            LFile1.SetVarChar(FENRALIX.SKGETVARCHAR.SK_VAR_LICENSEPW, password)
 
             MessageBox.Show("SpeechTags has been activated to retail version. Please restart the application to proceed.", "Success", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End

@@ -22,7 +22,6 @@ Imports System.Drawing.Printing
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Public Const WM_ACTIVATEAPP As Integer = &H1C
 
 #Region " Vista Slider-Related Support "
 

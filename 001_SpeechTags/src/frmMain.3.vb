@@ -8,18 +8,6 @@ Imports SpeechLib
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Private ReadOnly Property RecoContext() As SpSharedRecoContext
-        Get
-            Return _RecoContext
-        End Get
-    End Property
-
-    Public Overridable ReadOnly Property RecoContext2() As SpSharedRecoContext
-        Get
-            Return _RecoContext2
-        End Get
-    End Property
-
 
 #Region "App Control"
 

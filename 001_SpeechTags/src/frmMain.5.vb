@@ -163,7 +163,7 @@ Partial Public Class frmMain
     ''' recognition restarts the end timer with the interval for the field that received the text,
     ''' even when no field is checked.
     ''' </summary>
-    Private Sub RecoContext_Recognition(ByVal StreamNumber As Integer, ByVal StreamPosition As Object, ByVal RecognitionType As SpeechLib.SpeechRecognitionType, ByVal Result As SpeechLib.ISpeechRecoResult)
+    Private Sub RecoContext_Recognition(ByVal StreamNumber As Integer, ByVal StreamPosition As Object, ByVal RecognitionType As SpeechLib.SpeechRecognitionType, ByVal Result As SpeechLib.ISpeechRecoResult) Handles RecoContext.Recognition
         Dim cursorPos As Integer
         ' Takes every element of the phrase, with replacements applied, so spoken forms come back
         ' in their display form.

@@ -3,7 +3,7 @@ Imports SpeechLib
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Private Sub RecoContext2_Recognition(ByVal StreamNumber As Integer, ByVal StreamPosition As Object, ByVal RecognitionType As SpeechLib.SpeechRecognitionType, ByVal Result As SpeechLib.ISpeechRecoResult)
+    Private Sub RecoContext2_Recognition(ByVal StreamNumber As Integer, ByVal StreamPosition As Object, ByVal RecognitionType As SpeechLib.SpeechRecognitionType, ByVal Result As SpeechLib.ISpeechRecoResult) Handles RecoContext2.Recognition
 
         ' The score is written to the label before the threshold check, so a rejected phrase still
         ' shows its confidence.
