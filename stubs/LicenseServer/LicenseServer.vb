@@ -1,4 +1,4 @@
-' Stand-in for the SOLO licence server's client services (ConSoft.SOLOServer.Components.ClientServices).
+' Stand-in for the licence server's client services (the namespace that frmLicense names).
 ' There is no licence server here: every check and activation is refused with ResultCode 100
 ' (licence ID or password not found).
 Namespace ConSoft.SOLOServer.Components.ClientServices
