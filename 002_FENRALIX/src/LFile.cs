@@ -192,9 +192,9 @@ namespace FENRALIX
         }
 
         /// <summary>
-        /// Checks the registration codes: they must be the first two 31-bit words of an HMAC-SHA256
-        /// keyed with TCSeed and TCRegKey2Seed over the session code, computer number and trigger 31.
-        /// A match makes the licence full and returns 31; anything else returns 0 and changes nothing.
+        /// Checks the two registration codes against TCSeed, TCRegKey2Seed, this open's session code
+        /// and this computer's number. Codes that check out for trigger 31 make the licence full and
+        /// return 31; anything else returns 0 and changes nothing.
         /// </summary>
         public int TCode(int code1, int code2, int session, int compNo, int flags)
         {
