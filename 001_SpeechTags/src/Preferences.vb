@@ -49,8 +49,11 @@ Public Class Preferences
         CheckBoxSpeechSelected.BackColor = selectedCBBackColor
         TextBoxSpeechSelected.BackColor = selectedTBBackColor
 
-        'Set AutoCorrectList
-        myAutoCorrList = myFrmMain.AutoCorrList
+        'Set AutoCorrectList (a copy of its items, so that Cancel leaves frmMain's list unchanged)
+        myAutoCorrList = New ArrayList()
+        For Each myListItem As AutoCorrListItem In myFrmMain.AutoCorrList
+            myAutoCorrList.Add(New AutoCorrListItem(myListItem.ToReplace, myListItem.ReplaceWith, myListItem.Active))
+        Next
         Call RefreshCheckedListBoxACL()
     End Sub
 

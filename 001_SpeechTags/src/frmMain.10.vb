@@ -331,6 +331,8 @@ Partial Public Class frmMain
                 ' Every entry of AlbumItems must be an AlbumItemPhoto, or the cast in this loop
                 ' throws.
                 For Each curItem As AlbumItemPhoto In curAlbum.AlbumItems
+                    ' A used-up trial saves no more renames or captions, as saveCurrentItem refuses them.
+                    If licFrm.LFile1.IsDemo AndAlso licFrm.photoUpdatesLeft <= 0 Then Exit For
                     If (curItem.NeedsRename()) Then
                         problemMsg = ""
                         ' A failed rename is counted, but the info update for the same item is

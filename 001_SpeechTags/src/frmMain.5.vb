@@ -89,6 +89,9 @@ Partial Public Class frmMain
             reportProblem("Your Auto Correct list was unreadable. It has been cleared. Please check the list from prefrences.")
             AutoCorrList = New ArrayList()
         End If
+        ' A form wholly covered by its controls gets no Paint under X11, so the loaded font and
+        ' color are applied here too.
+        Me.UpdateSpeechCommandsFont()
 
         TrackBarSpeechEnd.Value = CInt(speechEndTimeMS)
         TrackBarSpeechEndFilename.Value = CInt(speechEndTimeMSFilename)

@@ -81,7 +81,7 @@ Partial Public Class frmMain
             ' ensure album name entered is valid
             If Trim(ComboBoxAlbumsList.Text) <> "" Then
                 Dim al As Album = GetAlbum(ComboBoxAlbumsList.Text)
-                If al.Title <> "" Then
+                If al.Title = "" Then
                     If IsFilenameValid(ComboBoxAlbumsList.Text) = False Then reportProblem("""" & ComboBoxAlbumsList.Text & """" & " cannot be used as an album name because some character used in it are not valid for filenames.") : Return
 
                     ' album name is valid but is it too long?

@@ -59,8 +59,20 @@ Namespace Transforms
             Me.kind = kind
         End Sub
 
+        ' libgdiplus leaves a bitmap that has been drawn on or from unchanged by a flip without a turn,
+        ' so the turn is made on a fresh copy of its pixels.
         Protected Overrides Sub Apply(b As Bitmap)
-            b.Img.RotateFlip(kind)
+            Dim img = b.Img, r As New Rectangle(0, 0, img.Width, img.Height)
+            Dim fresh As New Drawing.Bitmap(img.Width, img.Height, PixelFormat.Format32bppArgb)
+            Dim s = img.LockBits(r, ImageLockMode.ReadOnly, PixelFormat.Format32bppArgb)
+            Dim d = fresh.LockBits(r, ImageLockMode.WriteOnly, PixelFormat.Format32bppArgb)
+            Dim px(s.Stride * img.Height - 1) As Byte
+            Marshal.Copy(s.Scan0, px, 0, px.Length)
+            Marshal.Copy(px, 0, d.Scan0, px.Length)
+            img.UnlockBits(s)
+            fresh.UnlockBits(d)
+            fresh.RotateFlip(kind)
+            b.SetImage(fresh)
             Report(b, 1, 1)
         End Sub
     End Class
