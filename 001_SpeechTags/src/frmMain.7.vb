@@ -957,7 +957,9 @@ Partial Public Class frmMain
             If (Not currentAlbum.Title = "") Then
 
                 ' Clears and refills the album's node so the child order follows AlbumItems. The
-                ' album node must be keyed by its name under the root node.
+                ' album node must be keyed by its name under the root node. The album is selected
+                ' first, so that the selection is never a removed photo.
+                TreeView1.SelectedNode = TreeView1.Nodes(RootTreeNodeText).Nodes(albumName)
                 TreeView1.Nodes(RootTreeNodeText).Nodes(albumName).Nodes.Clear()
 
                 Dim currentItem As AlbumItem
