@@ -347,7 +347,8 @@ Partial Public Class frmMain
             Try
                 Albums.Remove(al)
                 ' Nodes.Item looks up by node Name, so album nodes must be named with the album
-                ' title.
+                ' title. The root is selected first, so the selection is not left on a removed node.
+                TreeView1.SelectedNode = TreeView1.Nodes(RootTreeNodeText)
                 TreeView1.Nodes.Item(RootTreeNodeText).Nodes.Item(albumName).Remove()
                 result = True
             Catch ex As Exception

@@ -66,6 +66,7 @@ Public Class JobTests
                  Press("Confirm", "Yes")
                  again.RemoveAlbumToolStripMenuItem1.PerformClick()
                  Assert.Null(Node(again, "Holiday"))
+                 Assert.Null(again.currentAlbum)
              End Sub)
     End Sub
 
