@@ -958,7 +958,8 @@ Partial Public Class frmMain
 
                 ' Clears and refills the album's node so the child order follows AlbumItems. The
                 ' album node must be keyed by its name under the root node. The album is selected
-                ' first, so that the selection is never a removed photo.
+                ' first, so that the selection is never a removed photo, and its thumbnails are
+                ' rebuilt from the refilled nodes.
                 TreeView1.SelectedNode = TreeView1.Nodes(RootTreeNodeText).Nodes(albumName)
                 TreeView1.Nodes(RootTreeNodeText).Nodes(albumName).Nodes.Clear()
 
@@ -968,6 +969,7 @@ Partial Public Class frmMain
                     AddItemNodeToTreeIfNotExist(albumName, currentItem.FilePath)
 
                 Next
+                UpdateThumbnails()
 
 
             End If
