@@ -72,15 +72,15 @@ namespace FENRALIX
             DateTime now = DateTime.Now;
             int days = GetVarNum(SKGETVARNUM.SK_VAR_EZTRIAL_DAYS_TO_RUN);
             if (EZTrial && !vars.ContainsKey(Key('D', (int)SKGETVARDATE.SK_VAR_EXP_DATE_HARD)) && days > 0)
-                Put('D', (int)SKGETVARDATE.SK_VAR_EXP_DATE_HARD, now.Date.AddDays(days).ToString(DateFmt, CultureInfo.InvariantCulture));
+                PutDate(SKGETVARDATE.SK_VAR_EXP_DATE_HARD, now.Date.AddDays(days));
             if (UseLastUsedTime)
             {
                 DateTime last = GetVarDate(SKGETVARDATE.SK_VAR_LAST_DATE).Date + GetVarDate(SKGETVARDATE.SK_VAR_LAST_TIME).TimeOfDay;
                 IsClockTurnedBack = now < last;
                 if (!IsClockTurnedBack)
                 {
-                    Put('D', (int)SKGETVARDATE.SK_VAR_LAST_DATE, now.Date.ToString(DateFmt, CultureInfo.InvariantCulture));
-                    Put('D', (int)SKGETVARDATE.SK_VAR_LAST_TIME, now.ToString(DateFmt, CultureInfo.InvariantCulture));
+                    PutDate(SKGETVARDATE.SK_VAR_LAST_DATE, now.Date);
+                    PutDate(SKGETVARDATE.SK_VAR_LAST_TIME, now);
                 }
             }
             Save();
@@ -141,8 +141,13 @@ namespace FENRALIX
 
         public void SetVarDate(SKGETVARDATE index, DateTime value)
         {
-            Put('D', (int)index, value.ToString(DateFmt, CultureInfo.InvariantCulture));
+            PutDate(index, value);
             Save();
+        }
+
+        void PutDate(SKGETVARDATE index, DateTime value)
+        {
+            Put('D', (int)index, value.ToString(DateFmt, CultureInfo.InvariantCulture));
         }
 
         /// <summary>"N" full, "D" disabled, any other letter a trial. Only TCode can make a licence full.</summary>
