@@ -151,7 +151,7 @@ Module SWK_AutoCL_Declares
     ''' buffer.
     ''' </summary>
     Declare Sub SK_GetErrorStr Lib "SKCA32.dll" (ByVal number As Integer, ByVal buffer As String)
-    Declare Function SK_GetHttp Lib "SKCA32.dll" (ByVal flags As Integer, ByVal server As String, ByVal port As Integer, ByVal url As String, ByVal licenseid As Integer, ByVal password As String, ByVal buffer As String, ByVal buffersize As String, ByVal bufferstart As Integer) As Integer
+    Declare Function SK_GetHttp Lib "SKCA32.dll" (ByVal flags As Integer, ByVal server As String, ByVal port As Integer, ByVal url As String, ByVal licenseid As Integer, ByVal password As String, ByVal buffer As String, ByVal buffersize As Integer, ByVal bufferstart As Integer) As Integer
     ''' <summary>
     ''' replacedby is ByRef, so the value comes back through it; pass a variable, not an
     ''' expression or constant.
@@ -167,7 +167,7 @@ Module SWK_AutoCL_Declares
     Declare Function SK_GetTCData Lib "SKCA32.dll" (ByVal server As String, ByVal proxy As String, ByVal url As String, ByVal licenseid As Integer, ByVal password As String, ByVal cenum As Integer, ByVal compno As Integer, ByRef result1 As Integer, ByRef result2 As Integer, ByVal licenseupd As String) As Integer
     Declare Function SK_GetTCDataEx Lib "SKCA32.dll" (ByVal flags As Integer, ByVal server As String, ByVal proxy As String, ByVal url As String, ByVal licenseid As Integer, ByVal password As String, ByVal cenum As Integer, ByVal compno As Integer, ByRef result1 As Integer, ByRef result2 As Integer, ByVal licenseupd As String) As Integer
     Declare Function SK_GetTCDataDlg Lib "SKCA32.dll" (ByVal hWnd As Integer, ByVal lfhandle As Integer, ByVal flags As Integer, ByVal server As String, ByVal proxy As String, ByVal url As String, ByVal usercode1 As Integer, ByVal usercode2 As Integer, ByRef regkey1 As Integer, ByRef regkey2 As Integer, ByRef licenseid As Integer, ByVal password As String, ByVal licenseupd As String) As Integer
-    Declare Sub SK_LibVersion Lib "SKCA32.dll" (ByRef ver1 As Integer, ByRef ver2 As Integer, ByRef ver3 As Integer, ByVal ver4 As Integer)
+    Declare Sub SK_LibVersion Lib "SKCA32.dll" (ByRef ver1 As Integer, ByRef ver2 As Integer, ByRef ver3 As Integer, ByRef ver4 As Integer)
     Declare Function SK_Parse Lib "SKCA32.dll" (ByVal flags As Integer, ByVal data As String, ByVal item As Integer, ByVal delimiter As String, ByVal value As String) As Integer
     Declare Function SK_PostCounters Lib "SKCA32.dll" (ByVal server As String, ByVal proxy As String, ByVal url As String, ByVal licenseid As Integer, ByVal counter1 As Integer, ByVal counter2 As Integer, ByVal counter3 As Integer, ByVal counter4 As Integer, ByVal counter5 As Integer, ByVal licenseupd As String) As Integer
     ''' <summary>

@@ -67,6 +67,29 @@ Public Class frmEdit
                 ' copied to the MemoryStream.
                 jpegWriter.Dispose()
 
+                If Not (jpegReader Is Nothing) Then
+                    jpegReader.Dispose()
+                End If
+
+                jpegReader = Nothing
+
+                jpegWriter = Nothing
+
+                'Save stream data
+                Using fileStream As New FileStream(myFilePath, FileMode.Create)
+
+                    'Copy from MemoryStream to FileStream:
+                    fileStream.Write(jpegStream.ToArray(), 0, jpegStream.ToArray().Length)
+                    fileStream.Flush()
+                    fileStream.Close()
+                    fileStream.Dispose()
+                End Using
+
+                ' The bitmap and dictionaries are released only once the file is written, so that
+                ' after a failed write Done can save the same edits again.
+                'Free up bitmap held by viewer
+                BitmapViewer1.Bitmap = Nothing
+
                 If Not exif Is Nothing Then
                     exif.Dispose()
                 End If
@@ -87,26 +110,6 @@ Public Class frmEdit
                 bitmap = Nothing
                 exif = Nothing
                 iptc = Nothing
-
-                If Not (jpegReader Is Nothing) Then
-                    jpegReader.Dispose()
-                End If
-
-                jpegReader = Nothing
-
-                jpegWriter = Nothing
-
-                'Free up file held by viewer
-                BitmapViewer1.Bitmap = Nothing
-
-                'Save stream data
-                Dim fileStream As New FileStream(myFilePath, FileMode.Create)
-
-                'Copy from MemoryStream to FileStream:
-                fileStream.Write(jpegStream.ToArray(), 0, jpegStream.ToArray().Length)
-                fileStream.Flush()
-                fileStream.Close()
-                fileStream.Dispose()
 
                 ' Clearing loaded turns any later Save into a no-op that returns True, since the
                 ' bitmap and dictionaries no longer exist.
@@ -215,6 +218,7 @@ Public Class frmEdit
         End If
         If Not bitmap Is Nothing Then
             bitmap.Dispose()
+            bitmap = Nothing
         End If
 
         If Not jpegReader Is Nothing Then
@@ -224,6 +228,7 @@ Public Class frmEdit
             Catch ex As Exception
             End Try
             jpegReader.Dispose()
+            jpegReader = Nothing
         End If
 
     End Sub

@@ -129,7 +129,7 @@ Public Class frmInputBox
         TextBoxInput.BackColor = myFrmMain.origTBBackColor
     End Sub
 
-    Private Sub RecoContext_Hypothesis(ByVal StreamNumber As Integer, ByVal StreamPosition As Object, ByVal Result As SpeechLib.ISpeechRecoResult)
+    Private Sub RecoContext_Hypothesis(ByVal StreamNumber As Integer, ByVal StreamPosition As Object, ByVal Result As SpeechLib.ISpeechRecoResult) Handles RecoContext.Hypothesis
         TimerSpeechEnd.Enabled = False
     End Sub
 

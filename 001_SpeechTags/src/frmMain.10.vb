@@ -298,6 +298,7 @@ Partial Public Class frmMain
         ' The item being edited is saved first. If that fails, nothing else is written.
         If (saveCurrentItem(problemMsg) = False) Then
             reportProblem(problemMsg)
+            restoreCursor()
             Exit Sub
         End If
 

@@ -121,10 +121,9 @@ Partial Public Class frmMain
             ' items to serialize. The deserializer in loadPreferences must list the same types.
             Dim arrayListSerializer As New XmlSerializer(GetType(System.Collections.ArrayList), New Type() {GetType(AutoCorrListItem)})
             arrayListSerializer.Serialize(stream, AutoCorrList)
-            ' The XML is kept as an ASCII string, and loadPreferences decodes it with ASCII too.
-            ' Encoding.ASCII turns every byte above 127 into '?', so only ASCII text comes back
-            ' unchanged.
-            My.Settings.AutoCorrList = System.Text.Encoding.ASCII.GetString(stream.ToArray)
+            ' The XML is kept as a UTF-8 string, and loadPreferences encodes it with UTF-8 too, so
+            ' accented and other non-ASCII characters come back unchanged.
+            My.Settings.AutoCorrList = System.Text.Encoding.UTF8.GetString(stream.ToArray)
 
             ' Any exception before this point skips Save, so nothing from this call is persisted.
             My.Settings.Save()
@@ -179,7 +178,7 @@ Partial Public Class frmMain
                     Dim arrayListDeserializer As New XmlSerializer(GetType(System.Collections.ArrayList), New Type() {GetType(AutoCorrListItem)})
                     Dim reader As XmlReader
 
-                    stream = New MemoryStream(System.Text.Encoding.ASCII.GetBytes(My.Settings.AutoCorrList))
+                    stream = New MemoryStream(System.Text.Encoding.UTF8.GetBytes(My.Settings.AutoCorrList))
                     ' A DTD in the stored setting makes the reader throw instead of processing it,
                     ' and the inner catch takes that case.
                     reader = New XmlTextReader(stream) With {.DtdProcessing = DtdProcessing.Prohibit}

@@ -185,6 +185,8 @@ Partial Public Class frmMain
         g.FillRectangle(Brushes.Gray, borderWidth + 2, borderWidth + 2, iw - 5 - (borderWidth * 2), ih - 5 - (borderWidth * 2))
         ' With iw = 225 the picture is drawn 178 px wide (225 - 7 - 40), starting at x = 23.
         g.DrawImage(newImage, borderWidth + 3, borderWidth + 3, iw - 7 - (borderWidth * 2), ih - 7 - (borderWidth * 2))
+        g.Dispose()
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = nw
 
     End Sub
@@ -573,9 +575,10 @@ Partial Public Class frmMain
         inDate = inDate.Trim
         ' EXIF dates have the form "YYYY:MM:DD HH:MM:SS". A match guarantees that the Substring
         ' offsets below hold digits: year at 0, month at 5, day at 8, hour at 11, minute at 14 and
-        ' second at 17.
+        ' second at 17. A month of 13 or a day of 32 fails TryParseExact and is shown as a bad
+        ' date.
         Dim dtformat As Regex = New Regex("^[0-9]{4}\:[0-9]{2}\:[0-9]{2}\ [0-9]{2}\:[0-9]{2}\:[0-9]{2}$")
-        If dtformat.Match(inDate).Success Then
+        If dtformat.Match(inDate).Success AndAlso DateTime.TryParseExact(inDate, "yyyy:MM:dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, Nothing) Then
             ret = inDate
             Dim yr As Integer
             Dim mo As Integer
@@ -591,9 +594,6 @@ Partial Public Class frmMain
             mn = Integer.Parse(inDate.Substring(14, 2))
             sc = Integer.Parse(inDate.Substring(17, 2))
 
-            ' The pattern checks only the digit shape, not ranges, so a month of 13 or a day of 32
-            ' makes this constructor throw ArgumentOutOfRangeException, and nothing here catches
-            ' it.
             Dim thedt As DateTime = New DateTime(yr, mo, dy, hr, mn, sc)
             ' The colons are escaped so they print literally instead of being replaced by the
             ' culture's time separator. Day and month names follow the current culture.
@@ -615,7 +615,7 @@ Partial Public Class frmMain
         Dim ret As String = ""
         inDate = inDate.Trim
         Dim dtformat As Regex = New Regex("^[0-9]{4}\:[0-9]{2}\:[0-9]{2}\ [0-9]{2}\:[0-9]{2}\:[0-9]{2}$")
-        If dtformat.Match(inDate).Success Then
+        If dtformat.Match(inDate).Success AndAlso DateTime.TryParseExact(inDate, "yyyy:MM:dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, Nothing) Then
             ret = inDate
             Dim yr As Integer
             Dim mo As Integer

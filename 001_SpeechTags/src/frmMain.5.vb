@@ -157,7 +157,7 @@ Partial Public Class frmMain
     ''' Dictation is still in progress, so the end timer is stopped here. It must not fire
     ''' mid-phrase; RecoContext_Recognition restarts it once the phrase is final.
     ''' </summary>
-    Private Sub RecoContext_Hypothesis(ByVal StreamNumber As Integer, ByVal StreamPosition As Object, ByVal Result As SpeechLib.ISpeechRecoResult)
+    Private Sub RecoContext_Hypothesis(ByVal StreamNumber As Integer, ByVal StreamPosition As Object, ByVal Result As SpeechLib.ISpeechRecoResult) Handles RecoContext.Hypothesis
         TimerSpeechEnd.Enabled = False
     End Sub
 

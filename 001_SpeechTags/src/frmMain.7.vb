@@ -374,6 +374,7 @@ Partial Public Class frmMain
             ' The tree and Albums were cleared before parsing, so a failure partway leaves only
             ' the albums read up to that point.
             reportProblem("Unable to load albums, please check if the " + albumsXML + " file exists and is valid. (" + ex.Message.ToString + ")")
+            If Not (reader Is Nothing) Then reader.Close()
             reader = Nothing
         End Try
 
@@ -407,8 +408,8 @@ Partial Public Class frmMain
             Dim filenameNoExt As Object
             Dim filePathName As Object
             Dim filetype As Object
-            ' Read errors are swallowed here. Items read before the error stay in the album and
-            ' the tree, and the album is still marked loaded below.
+            ' A missing file leaves the album empty and loaded. Any other read error is reported,
+            ' and the album is not marked loaded, so no save overwrites the file it failed to read.
             Try
 
 
@@ -461,8 +462,11 @@ Partial Public Class frmMain
 
                 End If
 
+            Catch ex As IO.FileNotFoundException
             Catch ex As Exception
-
+                If Not (reader Is Nothing) Then reader.Close()
+                reportProblem("Unable to load album '" + albumName + "' from " + albumFileName + " (" + ex.Message.ToString + ")")
+                Return
             End Try
 
             ' Mark album as having been loaded
@@ -566,6 +570,7 @@ Partial Public Class frmMain
                 End If
 
             Catch ex As Exception
+                If Not (reader Is Nothing) Then reader.Close()
             End Try
         End If
         Return items
@@ -709,6 +714,8 @@ Partial Public Class frmMain
                 ' A failed item save is reported here and is also left in emsg for the caller.
                 reportProblem(emsg)
                 success = False
+            Else
+                success = True
             End If
 
         Else

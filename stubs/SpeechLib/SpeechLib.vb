@@ -31,6 +31,7 @@ Public Interface ISpeechGrammarRule
 End Interface
 
 Public Class SpSharedRecoContext
+    Public Event Hypothesis(StreamNumber As Integer, StreamPosition As Object, Result As ISpeechRecoResult)
     Public Event Recognition(StreamNumber As Integer, StreamPosition As Object, RecognitionType As SpeechRecognitionType, Result As ISpeechRecoResult)
     Public ReadOnly Recognizer As New SpSharedRecognizer
     Private ReadOnly grammars As New List(Of ISpeechRecoGrammar)
@@ -101,11 +102,13 @@ Public Class SpSharedRecoContext
         If d IsNot Nothing Then d.Raise(result)
     End Sub
 
+    ' A whole line is heard at once, so its one hypothesis, the whole phrase, comes just before it is recognized.
     Private Sub Raise(result As ISpeechRecoResult)
         If Thread.CurrentThread Is owner Then
+            RaiseEvent Hypothesis(0, 0, result)
             RaiseEvent Recognition(0, 0, SpeechRecognitionType.SRTStandard, result)
         Else
-            sync.Post(Sub(s) RaiseEvent Recognition(0, 0, SpeechRecognitionType.SRTStandard, result), Nothing)
+            sync.Post(Sub(s) Raise(result), Nothing)
         End If
     End Sub
 End Class

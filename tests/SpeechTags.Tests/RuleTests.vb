@@ -68,6 +68,7 @@ Public Class RuleTests
     <Theory>
     <InlineData("2020:05:06 17:08:09", "Wednesday, May 6, 2020, 5:08:09 PM")>
     <InlineData("2020-05-06 17:08:09", "2020-05-06 17:08:09")>
+    <InlineData("2020:13:06 17:08:09", "2020:13:06 17:08:09")>
     Public Sub ExifDatesAreShownInFull(exif As String, shown As String)
         Test(Sub(dir)
                  Using m As New frmMain
@@ -136,11 +137,12 @@ Public Class RuleTests
                  Dim m = StartMain()
                  m.AutoCorrList.Add(New AutoCorrListItem("teh", "the", True))
                  m.AutoCorrList.Add(New AutoCorrListItem("adn", "and", False))
+                 m.AutoCorrList.Add(New AutoCorrListItem("cafe", "café", True))
                  Try
                      Assert.True(m.savePreferences(""))
                      m.AutoCorrList = Nothing
                      Assert.True(m.loadPreferences(""))
-                     Assert.Equal({"teh the True", "adn and False"}, m.AutoCorrList.Cast(Of AutoCorrListItem).Select(Function(i) i.ToReplace & " " & i.ReplaceWith & " " & i.Active.ToString()))
+                     Assert.Equal({"teh the True", "adn and False", "cafe café True"}, m.AutoCorrList.Cast(Of AutoCorrListItem).Select(Function(i) i.ToReplace & " " & i.ReplaceWith & " " & i.Active.ToString()))
                  Finally
                      SpeechTags.My.MySettings.Default.Reset()
                  End Try
