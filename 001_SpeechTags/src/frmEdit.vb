@@ -81,8 +81,6 @@ Public Class frmEdit
                     'Copy from MemoryStream to FileStream:
                     fileStream.Write(jpegStream.ToArray(), 0, jpegStream.ToArray().Length)
                     fileStream.Flush()
-                    fileStream.Close()
-                    fileStream.Dispose()
                 End Using
 
                 ' The bitmap and dictionaries are released only once the file is written, so that
