@@ -36,7 +36,7 @@ Partial Public Class frmMain
 
         Select Case TreeView1.SelectedNode.Level
 
-            Case 3 ' item
+            Case AlbumItemTreeNodeLevel
                 If (TreeView1.SelectedNode.Parent.Parent.Parent.Nodes.Count > 0) Then
                     ' parent is album group
                     If (TreeView1.SelectedNode.Parent.Parent.Index > 0) Then
@@ -47,7 +47,7 @@ Partial Public Class frmMain
                     End If
                 End If
 
-            Case 1
+            Case AlbumTreeNodeLevel
                 If (TreeView1.SelectedNode.Parent.Nodes.Count > 0) Then
                     If (TreeView1.SelectedNode.Index > 0) Then
                         TreeView1.SelectedNode.PrevNode.EnsureVisible()
@@ -55,7 +55,7 @@ Partial Public Class frmMain
                     End If
                 End If
 
-            Case 2 ' album
+            Case GroupDateTreeNodeLevel
                 If (TreeView1.SelectedNode.Parent.Parent.Nodes.Count > 0) Then
                     If (TreeView1.SelectedNode.Parent.Index > 0) Then
                         TreeView1.SelectedNode.Parent.PrevNode.EnsureVisible()
@@ -109,7 +109,7 @@ Partial Public Class frmMain
         Dim success As Boolean = False
         Select Case TreeView1.SelectedNode.Level
 
-            Case 3 ' item
+            Case AlbumItemTreeNodeLevel
                 If (TreeView1.SelectedNode.Parent.Parent.Nodes.Count > 0) Then
                     ' A move is tried only when the parent has a next sibling. If that sibling has
                     ' no children, the selection stays where it is.
@@ -122,7 +122,7 @@ Partial Public Class frmMain
                     End If
                 End If
 
-            Case 1 ' date
+            Case AlbumTreeNodeLevel
                 ' Descends two levels to the first grandchild. If the first child is empty, the
                 ' selection stays as it is.
                 If (TreeView1.SelectedNode.Nodes.Count > 0) Then
@@ -133,7 +133,7 @@ Partial Public Class frmMain
                     success = True
                 End If
 
-            Case 2 ' album
+            Case GroupDateTreeNodeLevel
                 If (TreeView1.SelectedNode.Parent.Nodes.Count > 0) Then
                     If (TreeView1.SelectedNode.Index < (TreeView1.SelectedNode.Parent.Nodes.Count - 1)) Then
                         If (TreeView1.SelectedNode.NextNode.Nodes.Count > 0) Then
@@ -161,7 +161,7 @@ Partial Public Class frmMain
         Dim success As Boolean = False
         Select Case TreeView1.SelectedNode.Level
 
-            Case 3 ' item
+            Case AlbumItemTreeNodeLevel
                 If (TreeView1.SelectedNode.Parent.Parent.Nodes.Count > 0) Then
                     If (TreeView1.SelectedNode.Parent.Index > 0) Then
                         If (TreeView1.SelectedNode.Parent.PrevNode.Nodes.Count > 0) Then
@@ -172,9 +172,9 @@ Partial Public Class frmMain
                     End If
                 End If
 
-            Case 1 ' date
+            Case AlbumTreeNodeLevel
 
-            Case 2 ' album
+            Case GroupDateTreeNodeLevel
                 If (TreeView1.SelectedNode.Parent.Nodes.Count > 0) Then
                     If (TreeView1.SelectedNode.Index > 0) Then
                         If (TreeView1.SelectedNode.PrevNode.Nodes.Count > 0) Then
@@ -202,7 +202,7 @@ Partial Public Class frmMain
         Dim success As Boolean = False
         Select Case TreeView1.SelectedNode.Level
 
-            Case 3 ' item
+            Case AlbumItemTreeNodeLevel
                 If (TreeView1.SelectedNode.Parent.Parent.Nodes.Count > 0) Then
                     If (TreeView1.SelectedNode.Parent.Parent.FirstNode.Nodes.Count > 0) Then
                         TreeView1.SelectedNode.Parent.Parent.FirstNode.FirstNode.EnsureVisible()
@@ -211,7 +211,7 @@ Partial Public Class frmMain
                     success = True
                 End If
 
-            Case 1 ' date
+            Case AlbumTreeNodeLevel
                 If (TreeView1.SelectedNode.Nodes.Count > 0) Then
                     If (TreeView1.SelectedNode.FirstNode.Nodes.Count > 0) Then
                         TreeView1.SelectedNode.FirstNode.FirstNode.EnsureVisible()
@@ -220,7 +220,7 @@ Partial Public Class frmMain
                     success = True
                 End If
 
-            Case 2 ' album
+            Case GroupDateTreeNodeLevel
                 If (TreeView1.SelectedNode.Parent.Nodes.Count > 0) Then
                     If (TreeView1.SelectedNode.Parent.FirstNode.Nodes.Count > 0) Then
                         TreeView1.SelectedNode.Parent.FirstNode.FirstNode.EnsureVisible()
@@ -247,7 +247,7 @@ Partial Public Class frmMain
         Dim success As Boolean = False
         Select Case TreeView1.SelectedNode.Level
 
-            Case 3 ' item
+            Case AlbumItemTreeNodeLevel
                 If (TreeView1.SelectedNode.Parent.Parent.Nodes.Count > 0) Then
                     If (TreeView1.SelectedNode.Parent.Parent.LastNode.Nodes.Count > 0) Then
                         TreeView1.SelectedNode.Parent.Parent.LastNode.FirstNode.EnsureVisible()
@@ -256,7 +256,7 @@ Partial Public Class frmMain
                     success = True
                 End If
 
-            Case 1 ' date
+            Case AlbumTreeNodeLevel
                 If (TreeView1.SelectedNode.Nodes.Count > 0) Then
                     If (TreeView1.SelectedNode.LastNode.Nodes.Count > 0) Then
                         TreeView1.SelectedNode.LastNode.FirstNode.EnsureVisible()
@@ -265,7 +265,7 @@ Partial Public Class frmMain
                     success = True
                 End If
 
-            Case 2 ' album
+            Case GroupDateTreeNodeLevel
                 If (TreeView1.SelectedNode.Parent.Nodes.Count > 0) Then
                     If (TreeView1.SelectedNode.Parent.LastNode.Nodes.Count > 0) Then
                         TreeView1.SelectedNode.Parent.LastNode.FirstNode.EnsureVisible()
@@ -291,7 +291,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub updateStatus(ByVal status_msg As String, Optional ByVal addSecs As Double = 3)
+    Private Sub updateStatus(ByVal status_msg As String, Optional ByVal addSecs As Double = RESET_SECS)
 
         ' Each call replaces resetTime, so a later message with the 3 second default cuts short an
         ' earlier 10 second error. Example: a call at t=100 s clears on the first tick after t=103
@@ -302,7 +302,7 @@ Partial Public Class frmMain
         ToolStripStatusLabel1.BackColor = statusNormBackColor
     End Sub
 
-    Private Sub updateStatusProblem(ByVal status_msg As String, Optional ByVal addSecs As Double = 10)
+    Private Sub updateStatusProblem(ByVal status_msg As String, Optional ByVal addSecs As Double = RESET_SECS_ERR)
 
         ' Errors default to 10 seconds instead of 3. The deadline is shared with updateStatus, so
         ' whichever call runs last sets it.

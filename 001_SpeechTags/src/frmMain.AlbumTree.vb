@@ -56,7 +56,7 @@ Partial Public Class frmMain
     Public Sub reportProblem(ByVal emsg As String)
 
         ' Publish it in the status bar before trying anything
-        updateStatusProblem(emsg, 10.0#)
+        updateStatusProblem(emsg, RESET_SECS_ERR)
 
         ' If the speech engine is active, lets try to set it to command mode
         ' because we're about to show the problem message box
@@ -230,7 +230,7 @@ Partial Public Class frmMain
         For Each fileMask In fileMasks
 
             Try
-                updateStatus("Looking for " & fileMask & " files...", 10000)
+                updateStatus("Looking for " & fileMask & " files...", INF_SECS)
                 ' AllDirectories recurses into subfolders. A single unreadable subfolder makes
                 ' GetFiles throw, so this mask contributes no files at all.
                 fi = My.Computer.FileSystem.GetDirectoryInfo(fromFolder).GetFiles(fileMask, System.IO.SearchOption.AllDirectories)
@@ -261,7 +261,7 @@ Partial Public Class frmMain
                 ' already collected.
                 If frmMessageBox.returnCode = Windows.Forms.DialogResult.No Then
 
-                    updateStatusProblem("Import aborted.", 10.0#)
+                    updateStatusProblem("Import aborted.", RESET_SECS_ERR)
                     Exit For
 
                 End If
@@ -270,7 +270,7 @@ Partial Public Class frmMain
 
         Next
 
-        updateStatusProblem("Found " & result.Count & " files.", 10.0#)
+        updateStatusProblem("Found " & result.Count & " files.", RESET_SECS_ERR)
 
         Return result
 
@@ -336,7 +336,7 @@ Partial Public Class frmMain
         Dim result As Boolean = False
 
         For Each catNode As TreeNode In TreeView1.Nodes(RootTreeNodeText).Nodes
-            If catNode.Level = 1 AndAlso catNode.Name = alName Then
+            If catNode.Level = AlbumTreeNodeLevel AndAlso catNode.Name = alName Then
                 result = True
                 Exit For
             End If
@@ -388,9 +388,9 @@ Partial Public Class frmMain
 
             Dim tempAlbumNode As TreeNode = Nothing
             For Each catNode As TreeNode In TreeView1.Nodes(RootTreeNodeText).Nodes(alName).Nodes
-                If catNode.Level = 2 Then
+                If catNode.Level = GroupDateTreeNodeLevel Then
                     For Each alItemNode As TreeNode In catNode.Nodes
-                        If alItemNode.Level = 3 AndAlso alItemNode.Name = alItemPath Then
+                        If alItemNode.Level = AlbumItemTreeNodeLevel AndAlso alItemNode.Name = alItemPath Then
                             tempAlbumNode = alItemNode
                             result = True
                             Exit For
@@ -418,9 +418,9 @@ Partial Public Class frmMain
 
             Dim parent As TreeNode = Nothing
             For Each catNode As TreeNode In TreeView1.Nodes(RootTreeNodeText).Nodes(alName).Nodes
-                If catNode.Level = 2 Then
+                If catNode.Level = GroupDateTreeNodeLevel Then
                     For Each alItemNode As TreeNode In catNode.Nodes
-                        If alItemNode.Level = 3 AndAlso alItemNode.Name = alItemPath Then
+                        If alItemNode.Level = AlbumItemTreeNodeLevel AndAlso alItemNode.Name = alItemPath Then
                             parent = alItemNode.Parent
                             alItemNode.Remove()
                             ' Leaving the loop right after Remove stops the enumeration from going
@@ -454,9 +454,9 @@ Partial Public Class frmMain
 
             Dim parent As TreeNode = Nothing
             For Each catNode As TreeNode In TreeView1.Nodes(RootTreeNodeText).Nodes(alName).Nodes
-                If catNode.Level = 2 Then
+                If catNode.Level = GroupDateTreeNodeLevel Then
                     For Each alItemNode As TreeNode In catNode.Nodes
-                        If alItemNode.Level = 3 AndAlso alItemNode.Name = alItemPath Then
+                        If alItemNode.Level = AlbumItemTreeNodeLevel AndAlso alItemNode.Name = alItemPath Then
                             parent = alItemNode.Parent
                             alItemNode.Text = Path.GetFileName(alNewItemPath)
                             ' Name must follow the new path, or later lookups by path will no
@@ -485,9 +485,9 @@ Partial Public Class frmMain
 
             Dim parent As TreeNode = Nothing
             For Each catNode As TreeNode In TreeView1.Nodes(RootTreeNodeText).Nodes(alName).Nodes
-                If catNode.Level = 2 Then
+                If catNode.Level = GroupDateTreeNodeLevel Then
                     For Each alItemNode As TreeNode In catNode.Nodes
-                        If alItemNode.Level = 3 AndAlso alItemNode.Name = alItemPath Then
+                        If alItemNode.Level = AlbumItemTreeNodeLevel AndAlso alItemNode.Name = alItemPath Then
                             parent = alItemNode.Parent
                             ' Setting SelectedNode from code raises AfterSelect, just as a user
                             ' click does.

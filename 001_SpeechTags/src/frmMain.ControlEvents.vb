@@ -237,7 +237,7 @@ Partial Public Class frmMain
                 a.Clear()
                 a.Loaded = False
 
-                updateStatusProblem("Album '" & albumName & "' is now closed.", 10)
+                updateStatusProblem("Album '" & albumName & "' is now closed.", RESET_SECS_ERR)
             Else
                 reportProblem("Album '" & albumName & "' is not loaded.")
             End If
@@ -276,12 +276,12 @@ Partial Public Class frmMain
         ' no selection, leaves the name empty.
         If TreeView1.SelectedNode Is Nothing Then
         Else
-            If TreeView1.SelectedNode.Level = 1 Then
+            If TreeView1.SelectedNode.Level = AlbumTreeNodeLevel Then
                 selectedAlbumName = TreeView1.SelectedNode.Text.ToString
-            ElseIf CDbl(TreeView1.SelectedNode.Level.ToString) = 3 Then
+            ElseIf TreeView1.SelectedNode.Level = AlbumItemTreeNodeLevel Then
                 'got three levels,  album,  and the child for filename and caption
                 selectedAlbumName = TreeView1.SelectedNode.Parent.Parent.Text.ToString
-            ElseIf CDbl(TreeView1.SelectedNode.Level.ToString) = 2 Then
+            ElseIf TreeView1.SelectedNode.Level = GroupDateTreeNodeLevel Then
                 selectedAlbumName = TreeView1.SelectedNode.Parent.Text.ToString
             End If
 
@@ -341,7 +341,7 @@ Partial Public Class frmMain
             UpdateThumbnails()
             restoreCursor()
             updateStatusProblem("Imported " & CStr(newImgCount) & " new files from " & CStr( _
-                                i) & " selected files.", 10)
+                                i) & " selected files.", RESET_SECS_ERR)
         End If
 
     End Sub
@@ -405,14 +405,14 @@ Partial Public Class frmMain
         ' Checked here means the app was listening, so the click turns listening off and restores
         ' the button's original look.
         If ToolStripButtonSpeechEnable.Checked Then
-            updateStatus("SpeechTags has stopped listening.", 3)
+            updateStatus("SpeechTags has stopped listening.", RESET_SECS)
             ToolStripButtonSpeechEnable.Text = "Start listening"
             ToolStripButtonSpeechEnable.ForeColor = origMCBForeColor
             ToolStripButtonSpeechEnable.Font = origMCBFont
 
             Me.switchToInactiveMode()
         Else
-            updateStatus("SpeechTags has started listening.", 3)
+            updateStatus("SpeechTags has started listening.", RESET_SECS)
             ToolStripButtonSpeechEnable.Text = "Stop listening"
             ToolStripButtonSpeechEnable.ForeColor = SpeechCommandColor
             ToolStripButtonSpeechEnable.Font = SpeechCommandFont
@@ -494,22 +494,22 @@ Partial Public Class frmMain
         ' an album or the root keeps it True.
         If Not prevNode Is Nothing Then
             prevNode.BackColor = TreeView1.BackColor
-            If prevNode.Level = 3 Then
-                If e.Node.Level = 3 Then
+            If prevNode.Level = AlbumItemTreeNodeLevel Then
+                If e.Node.Level = AlbumItemTreeNodeLevel Then
                     If e.Node.Parent Is prevNode.Parent Then
                         needToUpdateThumbnails = False
                     End If
-                ElseIf e.Node.Level = 2 Then
+                ElseIf e.Node.Level = GroupDateTreeNodeLevel Then
                     If e.Node Is prevNode.Parent Then
                         needToUpdateThumbnails = False
                     End If
                 End If
-            ElseIf prevNode.Level = 2 Then
-                If e.Node.Level = 3 Then
+            ElseIf prevNode.Level = GroupDateTreeNodeLevel Then
+                If e.Node.Level = AlbumItemTreeNodeLevel Then
                     If e.Node.Parent Is prevNode Then
                         needToUpdateThumbnails = False
                     End If
-                ElseIf e.Node.Level = 2 Then
+                ElseIf e.Node.Level = GroupDateTreeNodeLevel Then
                     If e.Node Is prevNode Then
                         needToUpdateThumbnails = False
                     End If
@@ -531,7 +531,7 @@ Partial Public Class frmMain
         currentAlbum = Nothing
         ' Only the root refreshes thumbnails immediately; other levels refresh after the album is
         ' resolved below.
-        If e.Node.Level < 1 Then '+------------------ change this code whenever you change from displaying one to two levels of thumbnails
+        If e.Node.Level < AlbumTreeNodeLevel Then '+------------------ change this code whenever you change from displaying one to two levels of thumbnails
             UpdateThumbnails()
         End If
         switchCursorToBusy()
@@ -541,7 +541,7 @@ Partial Public Class frmMain
 
         ' A photo node keeps the checkbox and text box reset above but not the search boxes. Every
         ' other level also clears search checkboxes, both text boxes and the speech-end timer.
-        If e.Node.Level <> 3 Then
+        If e.Node.Level <> AlbumItemTreeNodeLevel Then
             TimerSpeechEnd.Enabled = False
             Me.CheckBoxCaption.Checked = False
             Me.CheckBoxFilename.Checked = False
@@ -555,7 +555,7 @@ Partial Public Class frmMain
 
         Select Case e.Node.Level
 
-            Case 1
+            Case AlbumTreeNodeLevel
                 Dim al As Album
                 ' If GetAlbum throws, Exit Select skips the highlight and leaves currentAlbum as
                 ' Nothing.
@@ -575,7 +575,7 @@ Partial Public Class frmMain
                     End If
                 End If
                 e.Node.BackColor = Color.Yellow
-            Case 2
+            Case GroupDateTreeNodeLevel
                 Dim al As Album
                 Try
                     al = GetAlbum(e.Node.Parent.Text)
@@ -592,7 +592,7 @@ Partial Public Class frmMain
                 End If
                 e.Node.BackColor = Color.Yellow
 
-            Case 3
+            Case AlbumItemTreeNodeLevel
                 Dim al As Album
                 Try
                     al = GetAlbum(e.Node.Parent.Parent.Text)

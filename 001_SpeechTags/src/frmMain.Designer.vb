@@ -264,7 +264,7 @@ Partial Class frmMain
         '
         Me.ButtonACCSearch.Location = New System.Drawing.Point(335, 100)
         Me.ButtonACCSearch.Name = "ButtonACCSearch"
-        Me.ButtonACCSearch.Size = New System.Drawing.Size(173, WM_ACTIVATEAPP)
+        Me.ButtonACCSearch.Size = New System.Drawing.Size(173, 28)
         Me.ButtonACCSearch.TabIndex = 34
         Me.ButtonACCSearch.Text = "Auto Correct Caption"
         Me.ToolTip1.SetToolTip(Me.ButtonACCSearch, "Automatically correct caption search parameter (see preferences auto correct list" & _
@@ -275,7 +275,7 @@ Partial Class frmMain
         '
         Me.ButtonACFNSearch.Location = New System.Drawing.Point(168, 100)
         Me.ButtonACFNSearch.Name = "ButtonACFNSearch"
-        Me.ButtonACFNSearch.Size = New System.Drawing.Size(163, WM_ACTIVATEAPP)
+        Me.ButtonACFNSearch.Size = New System.Drawing.Size(163, 28)
         Me.ButtonACFNSearch.TabIndex = 33
         Me.ButtonACFNSearch.Text = "Auto Correct File Name"
         Me.ToolTip1.SetToolTip(Me.ButtonACFNSearch, "Automatically correct filename search parameter (see preferences for auto correct" & _
@@ -284,7 +284,7 @@ Partial Class frmMain
         '
         'ButtonRefreshAlbumList
         '
-        Me.ButtonRefreshAlbumList.Location = New System.Drawing.Point(WM_ACTIVATEAPP, 103)
+        Me.ButtonRefreshAlbumList.Location = New System.Drawing.Point(28, 103)
         Me.ButtonRefreshAlbumList.Name = "ButtonRefreshAlbumList"
         Me.ButtonRefreshAlbumList.Size = New System.Drawing.Size(105, 20)
         Me.ButtonRefreshAlbumList.TabIndex = 4
@@ -295,7 +295,7 @@ Partial Class frmMain
         'ComboBoxAlbumsList
         '
         Me.ComboBoxAlbumsList.FormattingEnabled = True
-        Me.ComboBoxAlbumsList.Location = New System.Drawing.Point(WM_ACTIVATEAPP, 81)
+        Me.ComboBoxAlbumsList.Location = New System.Drawing.Point(28, 81)
         Me.ComboBoxAlbumsList.Name = "ComboBoxAlbumsList"
         Me.ComboBoxAlbumsList.Size = New System.Drawing.Size(109, 21)
         Me.ComboBoxAlbumsList.TabIndex = 3
@@ -486,8 +486,8 @@ Partial Class frmMain
         '
         Me.ButtonStartSearch.Location = New System.Drawing.Point(168, 395)
         Me.ButtonStartSearch.Name = "ButtonStartSearch"
-        Me.ButtonStartSearch.Size = New System.Drawing.Size(158, WM_ACTIVATEAPP)
-        Me.ButtonStartSearch.TabIndex = WM_ACTIVATEAPP
+        Me.ButtonStartSearch.Size = New System.Drawing.Size(158, 28)
+        Me.ButtonStartSearch.TabIndex = 28
         Me.ButtonStartSearch.Text = "Start Search"
         Me.ToolTip1.SetToolTip(Me.ButtonStartSearch, "Start the search.")
         Me.ButtonStartSearch.UseVisualStyleBackColor = True
@@ -540,7 +540,7 @@ Partial Class frmMain
         '
         Me.ButtonACFN.Location = New System.Drawing.Point(3, 8)
         Me.ButtonACFN.Name = "ButtonACFN"
-        Me.ButtonACFN.Size = New System.Drawing.Size(181, WM_ACTIVATEAPP)
+        Me.ButtonACFN.Size = New System.Drawing.Size(181, 28)
         Me.ButtonACFN.TabIndex = 33
         Me.ButtonACFN.Text = "Auto Correct File Name"
         Me.ToolTip1.SetToolTip(Me.ButtonACFN, "Automatically correct filename (see Preferences for correction list).")
@@ -550,7 +550,7 @@ Partial Class frmMain
         '
         Me.ButtonACC.Location = New System.Drawing.Point(190, 8)
         Me.ButtonACC.Name = "ButtonACC"
-        Me.ButtonACC.Size = New System.Drawing.Size(183, WM_ACTIVATEAPP)
+        Me.ButtonACC.Size = New System.Drawing.Size(183, 28)
         Me.ButtonACC.TabIndex = 34
         Me.ButtonACC.Text = "Auto Correct Caption"
         Me.ToolTip1.SetToolTip(Me.ButtonACC, "Automatically correct caption (see Preferences for correction list).")
@@ -615,7 +615,7 @@ Partial Class frmMain
         Me.CheckBoxFilename.Location = New System.Drawing.Point(5, 32)
         Me.CheckBoxFilename.Name = "CheckBoxFilename"
         Me.CheckBoxFilename.Size = New System.Drawing.Size(88, 33)
-        Me.CheckBoxFilename.TabIndex = WM_ACTIVATEAPP
+        Me.CheckBoxFilename.TabIndex = 28
         Me.CheckBoxFilename.Text = "Filename:"
         Me.ToolTip1.SetToolTip(Me.CheckBoxFilename, "Start/stop changing file name by speech.")
         Me.CheckBoxFilename.UseVisualStyleBackColor = True

@@ -131,7 +131,7 @@ Partial Public Class frmMain
             RecoContext2 = New SpeechLib.SpSharedRecoContext()
             ' Commands use a second shared context with grammar ID 10, so they can be enabled
             ' apart from dictation.
-            Grammar2 = RecoContext2.CreateGrammar(10)
+            Grammar2 = RecoContext2.CreateGrammar(m_GrammarId)
             Try
                 Grammar2.CmdLoadFromFile(Util.AppPath() & "speechtags-cmds.xml", SpeechLib.SpeechLoadOption.SLODynamic)
             Catch ex As Exception
@@ -254,15 +254,15 @@ Partial Public Class frmMain
         Dim thumb As Aurigma.GraphicsMill.WinControls.ThumbnailListItem
 
         Select Case TreeView1.SelectedNode.Level
-            Case 3
+            Case AlbumItemTreeNodeLevel
                 For Each node As TreeNode In TreeView1.SelectedNode.Parent.Nodes
                     paths.Add(node.Name)
                 Next
-            Case 2
+            Case GroupDateTreeNodeLevel
                 For Each node As TreeNode In TreeView1.SelectedNode.Nodes
                     paths.Add(node.Name)
                 Next
-            Case 1
+            Case AlbumTreeNodeLevel
                 For Each node As TreeNode In TreeView1.SelectedNode.Nodes
                     For Each childNode As TreeNode In node.Nodes
                         paths.Add(childNode.Name)

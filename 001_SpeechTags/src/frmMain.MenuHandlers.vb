@@ -240,7 +240,7 @@ Partial Public Class frmMain
 
             ' An empty name stops here, before the filename-character and length checks.
             If (albumName = "") Then
-                updateStatusProblem("No new album name entered, aborting import!", 10)
+                updateStatusProblem("No new album name entered, aborting import!", RESET_SECS_ERR)
                 Return
             Else
                 If (IsFilenameValid(albumName) = False) Then
@@ -307,26 +307,26 @@ Partial Public Class frmMain
         Dim errors As Long = 0
 
         problemMsg = ""
-        updateStatus("Saving albums...", 10000)
+        updateStatus("Saving albums...", INF_SECS)
 
         If (saveAlbums(problemMsg) = False) Then
             reportProblem(problemMsg)
             errors += 1
         Else
-            updateStatusProblem("Album list saved successfully.", 10)
+            updateStatusProblem("Album list saved successfully.", RESET_SECS_ERR)
         End If
 
         ' Only Loaded albums have their items, renames and info written.
         For Each curAlbum As Album In Albums
             If (curAlbum.Loaded = True) Then
-                updateStatus("Saving album items from " & curAlbum.Title & "...", 10000)
+                updateStatus("Saving album items from " & curAlbum.Title & "...", INF_SECS)
 
                 problemMsg = ""
                 If (saveAlbumItems(curAlbum.Title, problemMsg) = False) Then
                     reportProblem(problemMsg)
                     errors += 1
                 Else
-                    updateStatusProblem("Items saved succesfully for album " & curAlbum.Title, 10)
+                    updateStatusProblem("Items saved succesfully for album " & curAlbum.Title, RESET_SECS_ERR)
                 End If
 
                 ' Every entry of AlbumItems must be an AlbumItemPhoto, or the cast in this loop
@@ -357,9 +357,9 @@ Partial Public Class frmMain
         Next
 
         If (errors > 0) Then
-            updateStatusProblem("Warning: " & errors & " errors occured during save!", 10)
+            updateStatusProblem("Warning: " & errors & " errors occured during save!", RESET_SECS_ERR)
         Else
-            updateStatusProblem("Albums saved successfully.", 10)
+            updateStatusProblem("Albums saved successfully.", RESET_SECS_ERR)
         End If
 
         restoreCursor()
@@ -458,7 +458,7 @@ Partial Public Class frmMain
         Next
 
         ' The status message is shown even when the list is empty or no entry was active.
-        updateStatusProblem("Auto Correct Complete.", 10)
+        updateStatusProblem("Auto Correct Complete.", RESET_SECS_ERR)
 
         Return outStr
 
@@ -670,7 +670,7 @@ Partial Public Class frmMain
                         ' The change goes through PerformClick so the button's own Click handling
                         ' runs, instead of recognition state being altered directly here.
                         Me.ToolStripButtonSpeechEnable.PerformClick()
-                        updateStatusProblem("SpeechTags has stopped listening because the application lost focus. Please click ""Start Listening"" to resume.", 10000)
+                        updateStatusProblem("SpeechTags has stopped listening because the application lost focus. Please click ""Start Listening"" to resume.", INF_SECS)
                     End If
                 End If
             End If

@@ -11,7 +11,7 @@ Partial Public Class frmMain
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        updateStatus("Speech Tags Loaded.", 3)
+        updateStatus("Speech Tags Loaded.", RESET_SECS)
     End Sub
 
 #End Region
@@ -108,7 +108,7 @@ Partial Public Class frmMain
             Return False
         End If
         For Each tn As TreeNode In TreeView1.Nodes(RootTreeNodeText).Nodes(alName).Nodes
-            If tn.Level = 2 Then
+            If tn.Level = GroupDateTreeNodeLevel Then
                 If tn.Name = groupDate Then
                     ret = True
                     Exit For
@@ -122,7 +122,7 @@ Partial Public Class frmMain
 
     Private Sub importNewPicsFromFolder(ByVal fromFolder As String, ByVal newAlbumName As String)
         Util.switchCursorToBusy()
-        updateStatus("Loading new images from " & fromFolder & " ...", 10000)
+        updateStatus("Loading new images from " & fromFolder & " ...", INF_SECS)
         ToolStripProgressBar1.Visible = True
         Dim fileList As ArrayList = getImageFilesFromFolder(fromFolder)
         Dim totalCnt As Integer = 0
@@ -133,7 +133,7 @@ Partial Public Class frmMain
         ' An empty folder gives a Maximum of 0, and the loop does not run.
         ToolStripProgressBar1.Maximum = totalCnt
         ToolStripProgressBar1.Value = 0
-        updateStatus("Processing images from " & fromFolder & " ...", 10000)
+        updateStatus("Processing images from " & fromFolder & " ...", INF_SECS)
         For Each imgFileInfo As FileInfo In fileList
             ' An empty FilePath means the path is not in the album yet, so files already present
             ' are skipped and not counted in addedCnt.
@@ -146,7 +146,7 @@ Partial Public Class frmMain
             ToolStripProgressBar1.Value = procCnt
         Next
         ToolStripProgressBar1.Visible = False
-        updateStatusProblem("Loaded " & addedCnt & " new images from " & fromFolder, 10)
+        updateStatusProblem("Loaded " & addedCnt & " new images from " & fromFolder, RESET_SECS_ERR)
         TreeView1.Nodes(RootTreeNodeText).Expand()
         TreeView1.Nodes(RootTreeNodeText).Nodes(newAlbumName).Expand()
         ' Thumbnails are refreshed once after the whole folder rather than once per file.
@@ -251,11 +251,11 @@ Partial Public Class frmMain
         End Try
 
         If myPhoto Is Nothing Then
-            updateStatusProblem("Could not find item " & filePath & "in album!", 10)
+            updateStatusProblem("Could not find item " & filePath & "in album!", RESET_SECS_ERR)
             If TreeView1.SelectedNode Is Nothing Then Exit Sub
             ' A level-3 node is an item, and Parent.Parent is its album node, so removal is only
             ' offered when the selected item belongs to the current album.
-            If TreeView1.SelectedNode.Level = 3 AndAlso TreeView1.SelectedNode.Parent.Parent.Name = currentAlbum.Title Then
+            If TreeView1.SelectedNode.Level = AlbumItemTreeNodeLevel AndAlso TreeView1.SelectedNode.Parent.Parent.Name = currentAlbum.Title Then
                 Dim frmResults = New frmMessageBox
                 frmMessageBox.Owner = Me
                 frmMessageBox.myButtons = MessageBoxButtons.YesNo
@@ -271,14 +271,14 @@ Partial Public Class frmMain
         Else
             currentItem = myPhoto
             If Not File.Exists(filePath) Then
-                updateStatusProblem("File no longer exists: " & filePath, 10)
+                updateStatusProblem("File no longer exists: " & filePath, RESET_SECS_ERR)
                 Exit Sub
             End If
             Try
                 img = myPhoto.GetImage()
 
                 If img Is Nothing Then
-                    updateStatusProblem("Unable to get image for file: " & filePath & " . Please make sure the file is not being used by another process.", 10)
+                    updateStatusProblem("Unable to get image for file: " & filePath & " . Please make sure the file is not being used by another process.", RESET_SECS_ERR)
                     Exit Sub
                 End If
                 ShowPictureInBox(myPhoto.GetImage)
@@ -286,10 +286,10 @@ Partial Public Class frmMain
                 ' not kept on the item.
                 If Not CacheImages Then myPhoto.GetImage = Nothing
             Catch e As Exception
-                updateStatusProblem("Unable to get image for file: " & filePath & " (" & e.Message.ToString & ")", 10)
+                updateStatusProblem("Unable to get image for file: " & filePath & " (" & e.Message.ToString & ")", RESET_SECS_ERR)
                 Exit Sub
             End Try
-            updateStatus(currentItem.FilePath, 10000)
+            updateStatus(currentItem.FilePath, INF_SECS)
             LabelOrigDateTime.Text = getFormattedExifDate(myPhoto.OrigDateTime)
             CaptionTB.Text = myPhoto.Caption
             FilenameTB.Text = myPhoto.NewFileName
@@ -355,7 +355,7 @@ Partial Public Class frmMain
     Private Sub startupChecks()
         'check if application data folder and albums file exist
         If Not Directory.Exists(MyAppDataPath) Then
-            updateStatusProblem("App Data Path: " & MyAppDataPath & " does not exist. Creating...", 10)
+            updateStatusProblem("App Data Path: " & MyAppDataPath & " does not exist. Creating...", RESET_SECS_ERR)
             Try
                 Directory.CreateDirectory(MyAppDataPath)
             Catch ex As Exception
@@ -364,7 +364,7 @@ Partial Public Class frmMain
             End Try
         End If
         If Not Directory.Exists(albumsXMLPath) Then
-            updateStatusProblem("Album Files Path: " & albumsXMLPath & " does not exist. Creating...", 10)
+            updateStatusProblem("Album Files Path: " & albumsXMLPath & " does not exist. Creating...", RESET_SECS_ERR)
             Try
                 Directory.CreateDirectory(albumsXMLPath)
             Catch ex As Exception
@@ -373,7 +373,7 @@ Partial Public Class frmMain
             End Try
         End If
         If Not File.Exists(albumsXML) Then
-            updateStatusProblem("Album File: " & albumsXML & " does not exist. Creating...", 10)
+            updateStatusProblem("Album File: " & albumsXML & " does not exist. Creating...", RESET_SECS_ERR)
             Try
                 ' Set to an empty list first so saveAlbums writes an empty album file.
                 Albums = New ArrayList
@@ -397,7 +397,7 @@ Partial Public Class frmMain
         Try
             ' You must retrieve the setting before you can check its value
             If My.Settings.CallUpgrade Then
-                updateStatusProblem("Upgrading settings...", 10)
+                updateStatusProblem("Upgrading settings...", RESET_SECS_ERR)
                 My.Settings.Upgrade()
                 My.Settings.CallUpgrade = False
             End If
@@ -440,7 +440,7 @@ Partial Public Class frmMain
         ' Stops here when no album could be found or created, before any tree node is looked up by
         ' alName.
         If GetAlbum(alName).Title = "" Then
-            updateStatusProblem("Drop aborted since no album specified!", 10)
+            updateStatusProblem("Drop aborted since no album specified!", RESET_SECS_ERR)
             Exit Sub
         End If
         TreeView1.Nodes(RootTreeNodeText).Nodes(alName).EnsureVisible()
@@ -527,7 +527,7 @@ Partial Public Class frmMain
                     Exit Function
                 Else
                     infoSucc = True
-                    updateStatusProblem("Successfully saved info to " & cip.FilePath, 10)
+                    updateStatusProblem("Successfully saved info to " & cip.FilePath, RESET_SECS_ERR)
                 End If
             End If
             Dim newfilepath As String
@@ -558,7 +558,7 @@ Partial Public Class frmMain
                 Else
                     renameSucc = True
                     RenameAlbumItemNodeIfExists(currentAlbum.Title, oldfilepath, newfilepath)
-                    updateStatusProblem("Successfully renamed file to " & cip.FilePath, 10)
+                    updateStatusProblem("Successfully renamed file to " & cip.FilePath, RESET_SECS_ERR)
                     UpdateThumbnails()
                 End If
             End If
@@ -600,7 +600,7 @@ Partial Public Class frmMain
             ret = thedt.ToString("dddd, MMMM d, yyyy, h\:mm\:ss tt")
         Else
             If inDate <> "" Then
-                updateStatusProblem("Bad EXIF Date Format (" & inDate & ")", 10)
+                updateStatusProblem("Bad EXIF Date Format (" & inDate & ")", RESET_SECS_ERR)
             End If
             ret = inDate
         End If
@@ -635,7 +635,7 @@ Partial Public Class frmMain
             ret = thedt.ToString("MMM d, yyyy")
         Else
             If inDate <> "" Then
-                updateStatusProblem("Bad Date Format (" & inDate & ")", 10)
+                updateStatusProblem("Bad Date Format (" & inDate & ")", RESET_SECS_ERR)
             End If
             ret = inDate
         End If

@@ -150,7 +150,7 @@ Partial Public Class frmMain
         switchToCommandMode()
 
         ' ....report to status bar results
-        updateStatusProblem("Search returned " & searchFoundList.Count & " result(s).", 10)
+        updateStatusProblem("Search returned " & searchFoundList.Count & " result(s).", RESET_SECS_ERR)
 
         ' ...manage results if there were any
         If searchFoundList.Count > 0 Then
@@ -327,7 +327,7 @@ Partial Public Class frmMain
         If frmMessageBox.returnCode = Windows.Forms.DialogResult.Yes Then
             ' remove album
             If RemoveAlbum(s, result) Then
-                updateStatusProblem("Removed album " & s, 10)
+                updateStatusProblem("Removed album " & s, RESET_SECS_ERR)
             Else
                 reportProblem(result)
             End If
@@ -383,7 +383,7 @@ Partial Public Class frmMain
             newName = frmInputBoxInstance.myInput
             If newName = "" Then
                 ' warning, do nothing
-                updateStatusProblem("No new album name entered, aborting rename!", 10)
+                updateStatusProblem("No new album name entered, aborting rename!", RESET_SECS_ERR)
                 Return
             Else
                 If IsFilenameValid(newName) = False Then
@@ -398,7 +398,7 @@ Partial Public Class frmMain
             If GetAlbum(newName).Title = "" Then
                 emsg = ""
                 If RenameAlbum(oldName, newName, emsg) Then
-                    updateStatusProblem("Renamed album '" & oldName & "' to '" & newName & "'", 10)
+                    updateStatusProblem("Renamed album '" & oldName & "' to '" & newName & "'", RESET_SECS_ERR)
                 Else
                     reportProblem(emsg)
                 End If
@@ -468,7 +468,7 @@ Partial Public Class frmMain
                 newName = frmInputBoxInstance.myInput
                 If newName = "" Then
                     ' warning, do nothing
-                    updateStatusProblem("No new album name entered, aborting rename!", 10)
+                    updateStatusProblem("No new album name entered, aborting rename!", RESET_SECS_ERR)
                     Return
                 Else
                     If IsFilenameValid(newName) = False Then
@@ -484,7 +484,7 @@ Partial Public Class frmMain
                 If alb.Title = "" Then
                     emsg = ""
                     If RenameAlbum(oldName, newName, emsg) Then
-                        updateStatusProblem("Renamed album '" & oldName & "' to '" & newName & "'", 10)
+                        updateStatusProblem("Renamed album '" & oldName & "' to '" & newName & "'", RESET_SECS_ERR)
                     Else
                         reportProblem(emsg)
                     End If
@@ -558,7 +558,7 @@ Partial Public Class frmMain
             If frmMessageBox.returnCode = Windows.Forms.DialogResult.Yes Then
                 ' remove album
                 If RemoveAlbum(s, result) Then
-                    updateStatusProblem("Removed album " & s, 10)
+                    updateStatusProblem("Removed album " & s, RESET_SECS_ERR)
                 Else
                     reportProblem(result)
                 End If

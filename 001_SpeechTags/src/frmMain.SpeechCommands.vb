@@ -374,7 +374,7 @@ Partial Public Class frmMain
         ' From the root, or from any level deeper than 3, it starts at the first photo of the
         ' first album.
         Select Case TreeView1.SelectedNode.Level
-            Case 3
+            Case AlbumItemTreeNodeLevel
                 ' Index runs from 0 to Count - 1. With 5 photos in the day, indices 0 to 3 have a
                 ' NextNode, and index 4 falls through to the next day.
                 If TreeView1.SelectedNode.Index < TreeView1.SelectedNode.Parent.Nodes.Count - 1 Then
@@ -390,17 +390,17 @@ Partial Public Class frmMain
                             TreeView1.SelectedNode.Parent.NextNode.FirstNode.EnsureVisible()
                             TreeView1.SelectedNode = TreeView1.SelectedNode.Parent.NextNode.FirstNode
                         Else
-                            updateStatusProblem("Already at last item.", 10)
+                            updateStatusProblem("Already at last item.", RESET_SECS_ERR)
 
                         End If
                     Else
-                        updateStatusProblem("Already at last item.", 10)
+                        updateStatusProblem("Already at last item.", RESET_SECS_ERR)
                     End If
                 End If
 
             ' The album and day levels never report "already at last". An empty album or day
             ' leaves the selection unchanged with no message.
-            Case 1 'album or trip level
+            Case AlbumTreeNodeLevel 'album or trip level
                 'go to the first day in the album/trip
                 If TreeView1.SelectedNode.Nodes.Count > 0 Then
                     If TreeView1.SelectedNode.FirstNode.Nodes.Count > 0 Then
@@ -408,7 +408,7 @@ Partial Public Class frmMain
                         TreeView1.SelectedNode = TreeView1.SelectedNode.FirstNode.FirstNode
                     End If
                 End If
-            Case 2 'day level
+            Case GroupDateTreeNodeLevel 'day level
                 'Go to the first phototnode of the day
                 If TreeView1.SelectedNode.Nodes.Count > 0 Then
                     TreeView1.SelectedNode.FirstNode.EnsureVisible()
@@ -444,7 +444,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
         Select Case TreeView1.SelectedNode.Level
-            Case 3
+            Case AlbumItemTreeNodeLevel
                 ' Steps back within the day. At the day's first photo it moves to the last photo
                 ' of the previous day in the same album, never into the previous album.
                 If TreeView1.SelectedNode.Index > 0 Then
@@ -459,10 +459,10 @@ Partial Public Class frmMain
                             TreeView1.SelectedNode.Parent.PrevNode.LastNode.EnsureVisible()
                             TreeView1.SelectedNode = TreeView1.SelectedNode.Parent.PrevNode.LastNode
                         Else
-                            updateStatusProblem("Already at first item.", 10)
+                            updateStatusProblem("Already at first item.", RESET_SECS_ERR)
                         End If
                     Else
-                        updateStatusProblem("Already at first item.", 10)
+                        updateStatusProblem("Already at first item.", RESET_SECS_ERR)
                     End If
                 End If
         End Select
@@ -484,7 +484,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
         Select Case TreeView1.SelectedNode.Level
-            Case 3
+            Case AlbumItemTreeNodeLevel
 
                 ' Parent.Parent is the current album, so this jumps to the start of the album, not
                 ' of the whole tree. If the album's first day is empty, nothing moves and no
@@ -497,7 +497,7 @@ Partial Public Class frmMain
                 End If
 
 
-            Case 1 'album or trip level
+            Case AlbumTreeNodeLevel 'album or trip level
                 'go to the first day in the album/trip
                 If TreeView1.SelectedNode.Nodes.Count > 0 Then
                     If TreeView1.SelectedNode.FirstNode.Nodes.Count > 0 Then
@@ -505,7 +505,7 @@ Partial Public Class frmMain
                         TreeView1.SelectedNode = TreeView1.SelectedNode.FirstNode.FirstNode
                     End If
                 End If
-            Case 2 'day level
+            Case GroupDateTreeNodeLevel 'day level
                 'Go to the first phototnode of the day
                 If TreeView1.SelectedNode.Nodes.Count > 0 Then
                     TreeView1.SelectedNode.FirstNode.EnsureVisible()
@@ -541,7 +541,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
         Select Case TreeView1.SelectedNode.Level
-            Case 3
+            Case AlbumItemTreeNodeLevel
 
                 If TreeView1.SelectedNode.Parent.Parent.Nodes.Count > 0 Then
                     ' If the album's last day has no photos, nothing moves, even when earlier days
@@ -551,7 +551,7 @@ Partial Public Class frmMain
                         TreeView1.SelectedNode = TreeView1.SelectedNode.Parent.Parent.LastNode.LastNode
                     End If
                 End If
-            Case 1 'album or trip level
+            Case AlbumTreeNodeLevel 'album or trip level
                 'go to the last day in the album/trip
                 If TreeView1.SelectedNode.Nodes.Count > 0 Then
                     If TreeView1.SelectedNode.LastNode.Nodes.Count > 0 Then
@@ -559,7 +559,7 @@ Partial Public Class frmMain
                         TreeView1.SelectedNode = TreeView1.SelectedNode.LastNode.LastNode
                     End If
                 End If
-            Case 2 'day level
+            Case GroupDateTreeNodeLevel 'day level
                 'Go to the last phototnode of the day
                 If TreeView1.SelectedNode.Nodes.Count > 0 Then
                     TreeView1.SelectedNode.LastNode.EnsureVisible()
@@ -592,7 +592,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
         Select Case TreeView1.SelectedNode.Level
-            Case 3
+            Case AlbumItemTreeNodeLevel
                 'Go to the next album
                 If TreeView1.SelectedNode.Parent.Parent.Parent.Nodes.Count > 0 Then
                     ' At the last album nothing changes, and unlike the photo moves, no status
@@ -602,7 +602,7 @@ Partial Public Class frmMain
                         TreeView1.SelectedNode = TreeView1.SelectedNode.Parent.Parent.NextNode
                     End If
                 End If
-            Case 1 'album or trip level
+            Case AlbumTreeNodeLevel 'album or trip level
                 'go to the next album if exists
                 If TreeView1.SelectedNode.Parent.Nodes.Count > 0 Then
                     If TreeView1.SelectedNode.Index < TreeView1.SelectedNode.Parent.Nodes.Count - 1 Then
@@ -610,7 +610,7 @@ Partial Public Class frmMain
                         TreeView1.SelectedNode = TreeView1.SelectedNode.NextNode
                     End If
                 End If
-            Case 2 'day level
+            Case GroupDateTreeNodeLevel 'day level
                 'Go to the next album if exists
                 If TreeView1.SelectedNode.Parent.Parent.Nodes.Count > 0 Then
                     If TreeView1.SelectedNode.Parent.Index < TreeView1.SelectedNode.Parent.Parent.Nodes.Count - 1 Then
