@@ -122,15 +122,15 @@ Public Class AlbumItem
         ' Return true if succeed
         ' Return false and emsg with reason if not
         Dim success As Boolean = False
-        Dim namePath As String
+        Dim dirPath As String
         emsg = ""
         Try
             If NeedsRename() Then
                 Dim sExt As String = System.IO.Path.GetExtension(FilePath)
-                namePath = System.IO.Path.GetDirectoryName(FilePath)
+                dirPath = System.IO.Path.GetDirectoryName(FilePath)
                 ' NewFileName holds no extension, so the original extension and folder are kept.
                 ' For example, "a.jpg" with NewFileName "b" becomes "b.jpg".
-                Dim sfileNew As String = namePath & "\" & NewFileName & sExt
+                Dim sfileNew As String = dirPath & "\" & NewFileName & sExt
                 If Util.IsFilenameValid(NewFileName) Then
                     ' An existing target is reported as a failure instead of being overwritten.
                     If IO.File.Exists(sfileNew) Then

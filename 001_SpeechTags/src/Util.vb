@@ -37,9 +37,9 @@ Module Util
         ' Any failure gives "", so a missing caption and an unreadable file look the same.
         Try
             Dim allIPTCData As IPTCData.IPTCRecords = IPTCData.IPTCMetaData.FromFile(filePath)
-            Dim fileTitleRecord As IPTCData.IPTCRecord = allIPTCData.GetRecord(2, 120)
-            If Not fileTitleRecord Is Nothing Then
-                fileCaption = fileTitleRecord.StringValue
+            Dim captionRecord As IPTCData.IPTCRecord = allIPTCData.GetRecord(2, 120)
+            If Not captionRecord Is Nothing Then
+                fileCaption = captionRecord.StringValue
             Else
                 fileCaption = ""
             End If
@@ -466,17 +466,17 @@ Module Util
     End Function
 
     Public Sub AddPeriodToEndIfMissingToTextBox(ByVal target As TextBox)
-        Dim selStart As Integer, result As String
+        Dim selStart As Integer, oldText As String
         ' Assigning Text resets the caret, so its position is read first.
         selStart = target.SelectionStart
 
-        result = target.Text
+        oldText = target.Text
 
         target.Text = AddPeriodToEndIfMissing(target.Text)
 
         ' The text is one character longer only when a period was inserted, and then the caret
         ' moves one place right.
-        If result.Length = target.Text.Length - 1 Then
+        If oldText.Length = target.Text.Length - 1 Then
             'a period was added
             target.SelectionStart = selStart + 1
         Else

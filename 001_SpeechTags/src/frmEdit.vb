@@ -27,7 +27,7 @@ Public Class frmEdit
 #Region "Save Image"
 
     Public Function Save() As Boolean
-        Dim no_errors_yes As Boolean = True
+        Dim success As Boolean = True
 
         Util.switchCursorToBusy()
 
@@ -119,13 +119,13 @@ Public Class frmEdit
             ' On failure the user sees a warning and the function returns False, so Done leaves
             ' the form open.
             MessageBox.Show("Problem saving image: " & ex.Message.ToString, "Problem", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            no_errors_yes = False
+            success = False
         End Try
 
         ' Reached on both success and failure, because the exception is caught above.
         Util.restoreCursor()
 
-        Return no_errors_yes
+        Return success
 
     End Function
 
@@ -330,9 +330,9 @@ Public Class frmEdit
     End Sub
 
     Public Sub AutoBrightness()
-        Dim bb As Aurigma.GraphicsMill.Transforms.Brightness = New Aurigma.GraphicsMill.Transforms.Brightness()
-        bb.Auto = True
-        ApplyTransform(bb)
+        Dim brightnessTransform As Aurigma.GraphicsMill.Transforms.Brightness = New Aurigma.GraphicsMill.Transforms.Brightness()
+        brightnessTransform.Auto = True
+        ApplyTransform(brightnessTransform)
     End Sub
 
 
@@ -342,10 +342,10 @@ Public Class frmEdit
 
 
     Public Sub AutoContrast()
-        Dim cc As Aurigma.GraphicsMill.Transforms.Contrast = New Aurigma.GraphicsMill.Transforms.Contrast()
+        Dim contrastTransform As Aurigma.GraphicsMill.Transforms.Contrast = New Aurigma.GraphicsMill.Transforms.Contrast()
 
-        cc.Auto = True
-        ApplyTransform(cc)
+        contrastTransform.Auto = True
+        ApplyTransform(contrastTransform)
     End Sub
 
     Private Sub ToolStripButtonAutoContrast_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonAutoContrast.Click

@@ -405,7 +405,7 @@ Partial Public Class frmMain
             Dim albumFileName As String = albumsXMLPath + albumName + ext_XML
 
 
-            Dim filenameNoExt As Object
+            Dim fileName As Object
             Dim filePathName As Object
             Dim filetype As Object
             ' A missing file leaves the album empty and loaded. Any other read error is reported,
@@ -441,7 +441,7 @@ Partial Public Class frmMain
                         ' saveAlbumItems writes them. After the second read the reader rests on
                         ' the item end tag.
                         filePathName = reader.ReadElementString(XML_FULL_PATH)
-                        filenameNoExt = IO.Path.GetFileName(filePathName)
+                        fileName = IO.Path.GetFileName(filePathName)
                         filetype = reader.ReadElementString(XML_FILE_TYPE)
 
                         ' Only items of type photo are added. Any other type is read past and
@@ -522,7 +522,7 @@ Partial Public Class frmMain
 
             Dim albumFileName As String = albumsXMLPath + albumName + ext_XML
 
-            Dim filenameNoExt As Object
+            Dim fileName As Object
             Dim filePathName As Object
             Dim filetype As Object
             Try
@@ -551,7 +551,7 @@ Partial Public Class frmMain
                         reader.Read()
 
                         filePathName = reader.ReadElementString(XML_FULL_PATH)
-                        filenameNoExt = IO.Path.GetFileName(filePathName)
+                        fileName = IO.Path.GetFileName(filePathName)
                         filetype = reader.ReadElementString(XML_FILE_TYPE)
 
                         Select Case filetype

@@ -226,7 +226,7 @@ Partial Public Class frmMain
         Dim fi() As FileInfo
         Dim f As FileInfo
 
-        Dim sectionNum As Integer = 0
+        Dim fileNum As Integer = 0
         For Each fileMask In fileMasks
 
             Try
@@ -234,17 +234,17 @@ Partial Public Class frmMain
                 ' AllDirectories recurses into subfolders. A single unreadable subfolder makes
                 ' GetFiles throw, so this mask contributes no files at all.
                 fi = My.Computer.FileSystem.GetDirectoryInfo(fromFolder).GetFiles(fileMask, System.IO.SearchOption.AllDirectories)
-                ' sectionNum counts up to at most fi.Length, so Value never goes past Maximum. An
+                ' fileNum counts up to at most fi.Length, so Value never goes past Maximum. An
                 ' empty folder gives Maximum 0 and Value 0.
                 ToolStripProgressBar1.Maximum = fi.Length
                 ToolStripProgressBar1.Minimum = 0
                 ToolStripProgressBar1.Value = 0
 
-                sectionNum = 0
+                fileNum = 0
                 For Each f In fi
                     result.Add(f)
-                    sectionNum += 1
-                    ToolStripProgressBar1.Value = sectionNum
+                    fileNum += 1
+                    ToolStripProgressBar1.Value = fileNum
                 Next
 
             Catch ex As Exception
@@ -386,18 +386,18 @@ Partial Public Class frmMain
 
         Else
 
-            Dim tempAlbumNode As TreeNode = Nothing
+            Dim foundItemNode As TreeNode = Nothing
             For Each catNode As TreeNode In TreeView1.Nodes(RootTreeNodeText).Nodes(alName).Nodes
                 If catNode.Level = GroupDateTreeNodeLevel Then
                     For Each alItemNode As TreeNode In catNode.Nodes
                         If alItemNode.Level = AlbumItemTreeNodeLevel AndAlso alItemNode.Name = alItemPath Then
-                            tempAlbumNode = alItemNode
+                            foundItemNode = alItemNode
                             result = True
                             Exit For
                         End If
                     Next
                 End If
-                If Not tempAlbumNode Is Nothing Then
+                If Not foundItemNode Is Nothing Then
                     Exit For
                 End If
             Next

@@ -522,7 +522,7 @@ Partial Public Class frmMain
 
         ' The album that was current before this selection, compared below to decide whether
         ' thumbnails must be rebuilt.
-        Dim a As Album = currentAlbum
+        Dim prevAlbum As Album = currentAlbum
 
         ' currentItem is cleared before the checkboxes and text boxes are reset below. Their
         ' CheckedChanged and TextChanged handlers then cannot write an empty filename or caption,
@@ -623,8 +623,8 @@ Partial Public Class frmMain
         ' the level-2 group changed. If no album was resolved (root, or a failed lookup), this
         ' block is skipped.
         If Not currentAlbum Is Nothing Then
-            If Not a Is Nothing Then
-                If currentAlbum.Title <> a.Title Then
+            If Not prevAlbum Is Nothing Then
+                If currentAlbum.Title <> prevAlbum.Title Then
                     UpdateThumbnails()
                 ElseIf needToUpdateThumbnails Then
                     UpdateThumbnails()

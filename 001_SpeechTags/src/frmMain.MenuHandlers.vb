@@ -538,7 +538,7 @@ Partial Public Class frmMain
 
             switchToCommandMode()
 
-            myFrmEdit = New sPeechTags.frmEdit()
+            myFrmEdit = New SpeechTags.frmEdit()
             myFrmEdit.Owner = Me
 
             ' Show is modeless, so the main form stays usable while the editor is open. The

@@ -208,15 +208,15 @@ Partial Public Class frmMain
         ' This is the height the search panel needs to show ButtonStartSearch fully: the toolbar
         ' height, the button's bottom edge and a 10 px margin. Example: a toolbar of 25 and a
         ' button at Y 100 that is 23 high give 158.
-        Dim ll As Object = ToolStrip3.Height + ButtonStartSearch.Location.Y + ButtonStartSearch.Height + 10
-        If (SplitContainer4.SplitterDistance < ll) Then
-            If (SplitContainer3.SplitterDistance < ll AndAlso SplitContainer3.Height > ll) Then
-                ' Moves the outer splitter halfway between ll and its container's bottom, but only
-                ' when that container is taller than ll. With a height of 600 and ll of 158 that
-                ' is 158 + 221 = 379.
-                SplitContainer3.SplitterDistance = ll + ((SplitContainer3.Height - ll) / 2)
+        Dim searchPanelMinHeight As Object = ToolStrip3.Height + ButtonStartSearch.Location.Y + ButtonStartSearch.Height + 10
+        If (SplitContainer4.SplitterDistance < searchPanelMinHeight) Then
+            If (SplitContainer3.SplitterDistance < searchPanelMinHeight AndAlso SplitContainer3.Height > searchPanelMinHeight) Then
+                ' Moves the outer splitter halfway between searchPanelMinHeight and its container's
+                ' bottom, but only when that container is taller than searchPanelMinHeight. With a
+                ' height of 600 and searchPanelMinHeight of 158 that is 158 + 221 = 379.
+                SplitContainer3.SplitterDistance = searchPanelMinHeight + ((SplitContainer3.Height - searchPanelMinHeight) / 2)
             End If
-            SplitContainer4.SplitterDistance = ll
+            SplitContainer4.SplitterDistance = searchPanelMinHeight
         End If
     End Sub
 

@@ -15,9 +15,9 @@ Partial Public Class frmMain
         Dim searchFilenameExcl As String
         Dim searchCaption As String
         Dim searchCaptionExcl As String
-        Dim fcRelation As String
+        Dim filenameRelation As String
         Dim captionRelation As String
-        Dim newAdd As Integer
+        Dim albumNumber As Integer
         Dim index As Integer
         Dim strPhoto As String
 
@@ -36,12 +36,12 @@ Partial Public Class frmMain
         searchFilenameExcl = ""
         searchCaption = ""
         searchCaptionExcl = ""
-        fcRelation = ""
+        filenameRelation = ""
         captionRelation = ""
         fnamecaptionANDorOR = "AND"
 
         ' ....whether or not each word in search string should be trreated as OR(possibilities) or AND (must have in result)
-        If RadioButtonFilenameOR.Checked Then fcRelation = "OR" Else fcRelation = "AND"
+        If RadioButtonFilenameOR.Checked Then filenameRelation = "OR" Else filenameRelation = "AND"
         If RadioButtonCaptionOR.Checked Then captionRelation = "OR" Else captionRelation = "AND"
 
         ' ...whether or not the filename and caption criteria should be treated as OR or AND
@@ -97,7 +97,7 @@ Partial Public Class frmMain
         Try
             If Trim(FilenameSearchTB.Text) <> "" Then
                 result = ""
-                If BuildSearchRegEx(FilenameSearchTB.Text, searchFilename, searchFilenameExcl, result, fcRelation, CheckBoxSearchIgnoreSpace.Checked, CheckBoxWholeWords.Checked) = False Then reportProblem(result) : Return
+                If BuildSearchRegEx(FilenameSearchTB.Text, searchFilename, searchFilenameExcl, result, filenameRelation, CheckBoxSearchIgnoreSpace.Checked, CheckBoxWholeWords.Checked) = False Then reportProblem(result) : Return
                 If Not searchFilename = "" Then
                     ' The pattern stays Nothing when the text held only exclusion terms, so code
                     ' reading it must allow for Nothing.
@@ -163,16 +163,16 @@ Partial Public Class frmMain
             ElseIf RadioButtonResultsInSelected.Checked = True Then
                 currentSearchTargetAlbum = ComboBoxAlbumsList.Text
             Else
-                newAdd = 1
+                albumNumber = 1
                 ' Tries albumNamePrefixSearch followed by 1, 2, ... up to maxSearchNum and takes
                 ' the first name no album uses yet. If names ending in 1 and 2 exist, the one
                 ' ending in 3 is chosen. If every number is taken, the name stays "" and the
                 ' problem is reported below.
-                While currentSearchTargetAlbum = "" And newAdd <= maxSearchNum
-                    currentSearchTargetAlbum = albumNamePrefixSearch + newAdd.ToString
+                While currentSearchTargetAlbum = "" And albumNumber <= maxSearchNum
+                    currentSearchTargetAlbum = albumNamePrefixSearch + albumNumber.ToString
                     ' GetAlbum returns an album with an empty Title when no album of that name
                     ' exists, so a non-empty Title means the name is taken.
-                    If GetAlbum(currentSearchTargetAlbum).Title <> "" Then currentSearchTargetAlbum = "" : newAdd += 1
+                    If GetAlbum(currentSearchTargetAlbum).Title <> "" Then currentSearchTargetAlbum = "" : albumNumber += 1
                 End While
             End If
             If Not currentSearchTargetAlbum = "" Then
@@ -229,14 +229,14 @@ Partial Public Class frmMain
         searchRegEx = ""
         exclRegEx = ""
         Dim searchParts As Object
-        Dim fnameOrig As String = ""
+        Dim wordBoundary As String = ""
 
         If Not wholeWordsOnly Then
-            fnameOrig = ""
+            wordBoundary = ""
         Else
             ' \b on both sides restricts each term to whole-word matches. For example, "cat" then
             ' no longer matches "category".
-            fnameOrig = "\b"
+            wordBoundary = "\b"
         End If
 
         seenButNotYet = False
@@ -268,19 +268,19 @@ Partial Public Class frmMain
                     If relation = "OR" Then
                         ' An OR term is an alternative. "cat" and "dog" give
                         ' (?:.*?cat.*)|(?:.*?dog.*) once the trailing "|" is removed.
-                        searchRegEx = searchRegEx + "(?:.*?" & fnameOrig & strSrch & fnameOrig & ".*)|"
+                        searchRegEx = searchRegEx + "(?:.*?" & wordBoundary & strSrch & wordBoundary & ".*)|"
                     Else
                         ' An AND term is a zero-width lookahead, and all of them must hold at the
                         ' same start. For "cat" and "dog" with whole words this gives
                         ' (?=.*?\bcat\b.*)(?=.*?\bdog\b.*), which matches "dog and cat" in either
                         ' order. No "|" is added, which is why the trailing trim below only runs
                         ' for OR.
-                        searchRegEx = searchRegEx + "(?=.*?" & fnameOrig & strSrch & fnameOrig & ".*)"
+                        searchRegEx = searchRegEx + "(?=.*?" & wordBoundary & strSrch & wordBoundary & ".*)"
                     End If
                 Else
                     ' Exclusions are always joined as alternatives, whatever the relation, so any
                     ' one excluded word is enough to match the exclusion pattern.
-                    exclRegEx = exclRegEx + "(?:.*?" & fnameOrig & strSrch & fnameOrig & ".*)|"
+                    exclRegEx = exclRegEx + "(?:.*?" & wordBoundary & strSrch & wordBoundary & ".*)|"
                 End If
             End If
         Next
@@ -306,7 +306,7 @@ Partial Public Class frmMain
 
     ' remove current from current album
     Private Sub RemoveCurrentAlbum()
-        Dim s, result As String
+        Dim albumName, result As String
         result = ""
         If currentAlbum Is Nothing Then reportProblem("Please select an album first before trying to remove it.") : Return
         ' Pending changes to the current item are saved first. If saving fails, the removal is
@@ -315,19 +315,19 @@ Partial Public Class frmMain
             reportProblem(result) : Return
         End If
         result = ""
-        s = currentAlbum.Title
+        albumName = currentAlbum.Title
         Dim frmMessageBoxInstance As frmMessageBox
         frmMessageBoxInstance = New frmMessageBox()
         frmMessageBox.Owner = Me
         frmMessageBox.myButtons = MessageBoxButtons.YesNo
         frmMessageBox.myIcon = MessageBoxIcon.Question
         frmMessageBox.title = "Confirm"
-        frmMessageBox.promptText = "Do you really wish to remove album '" & s & "'?"
+        frmMessageBox.promptText = "Do you really wish to remove album '" & albumName & "'?"
         frmMessageBox.ShowDialog(Me)
         If frmMessageBox.returnCode = Windows.Forms.DialogResult.Yes Then
             ' remove album
-            If RemoveAlbum(s, result) Then
-                updateStatusProblem("Removed album " & s, RESET_SECS_ERR)
+            If RemoveAlbum(albumName, result) Then
+                updateStatusProblem("Removed album " & albumName, RESET_SECS_ERR)
             Else
                 reportProblem(result)
             End If
@@ -534,7 +534,7 @@ Partial Public Class frmMain
 
     ' remove album
     Private Sub ToolStripMenuItemRemoveAlbum_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemRemoveAlbum.Click
-        Dim s, result, emsg As String
+        Dim albumName, result, emsg As String
         Dim al As Album
 
         If Not (rightClickNode Is Nothing) Then
@@ -543,8 +543,8 @@ Partial Public Class frmMain
                 reportProblem(emsg) : Return
             End If
             result = ""
-            s = rightClickNode.Name
-            al = GetAlbum(s)
+            albumName = rightClickNode.Name
+            al = GetAlbum(albumName)
             ' A node that does not name an existing album is ignored without any message.
             If al.Title = "" Then Return
             Dim frmMessageBoxInstance As frmMessageBox
@@ -553,12 +553,12 @@ Partial Public Class frmMain
             frmMessageBox.myButtons = MessageBoxButtons.YesNo
             frmMessageBox.myIcon = MessageBoxIcon.Question
             frmMessageBox.title = "Confirm"
-            frmMessageBox.promptText = "Do you really wish to remove album '" & s & "'?"
+            frmMessageBox.promptText = "Do you really wish to remove album '" & albumName & "'?"
             frmMessageBox.ShowDialog(Me)
             If frmMessageBox.returnCode = Windows.Forms.DialogResult.Yes Then
                 ' remove album
-                If RemoveAlbum(s, result) Then
-                    updateStatusProblem("Removed album " & s, RESET_SECS_ERR)
+                If RemoveAlbum(albumName, result) Then
+                    updateStatusProblem("Removed album " & albumName, RESET_SECS_ERR)
                 Else
                     reportProblem(result)
                 End If

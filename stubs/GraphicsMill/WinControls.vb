@@ -9,7 +9,7 @@ Namespace WinControls
     ' Shows Bitmap centred at Zoom, and repaints when the bitmap changes or is replaced.
     Public Class BitmapViewer
         Inherits Control
-        Private bmp As Bitmap, z As Single = 1
+        Private bmp As Bitmap, zoomFactor As Single = 1
         Public Property BitmapBackColor2 As Color
         Public Property BitmapBorderColor As Color
         Public Property BorderStyle As Border3DStyle = Border3DStyle.Flat
@@ -35,10 +35,10 @@ Namespace WinControls
 
         Public Property Zoom As Single
             Get
-                Return z
+                Return zoomFactor
             End Get
             Set(value As Single)
-                z = value
+                zoomFactor = value
                 Invalidate()
             End Set
         End Property
@@ -50,7 +50,7 @@ Namespace WinControls
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             MyBase.OnPaint(e)
             If bmp IsNot Nothing AndAlso bmp.Img IsNot Nothing Then
-                Dim w = CInt(bmp.Width * z), h = CInt(bmp.Height * z)
+                Dim w = CInt(bmp.Width * zoomFactor), h = CInt(bmp.Height * zoomFactor)
                 Dim r As New Rectangle((Width - w) \ 2, (Height - h) \ 2, w, h)
                 Using br As New SolidBrush(BitmapBackColor2), p As New Pen(BitmapBorderColor)
                     e.Graphics.FillRectangle(br, r)
