@@ -130,8 +130,7 @@ Public Class Preferences
     Private Sub CheckedListBoxACL_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles CheckedListBoxACL.ItemCheck
         ' e.Index is used directly as an index into myAutoCorrList. This holds only while the list
         ' box and the list keep the same order, which refresh, add and delete maintain.
-        Dim objMyListItem As Object = myAutoCorrList.Item(e.Index)
-        Dim myListItem As AutoCorrListItem = objMyListItem
+        Dim myListItem As AutoCorrListItem = myAutoCorrList.Item(e.Index)
         If (e.NewValue = CheckState.Checked) Then
             myListItem.Active = True
         Else

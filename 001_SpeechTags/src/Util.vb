@@ -57,7 +57,7 @@ Module Util
         Dim isImage As Boolean = False
 
         ' The check ignores case, so "A.JPG" passes but ".jpeg" does not.
-        Dim fExt As String = LCase(System.IO.Path.GetExtension(path)).ToString
+        Dim fExt As String = LCase(System.IO.Path.GetExtension(path))
 
         If fExt = ".jpg" Then isImage = True
 
@@ -74,19 +74,15 @@ Module Util
     ''' <remarks></remarks>
     Public Function DateToTimestamp(ByVal inDate As DateTime) As String
 
-        Dim result As String = ""
-
         ' Fixed-width fields give 17 digits that sort as text in time order, e.g. 2007-01-09
         ' 12:51:32.296 gives "20070109125132296".
-        result = PadLeft(inDate.Year, "0", 4) & _
+        Return PadLeft(inDate.Year, "0", 4) & _
                     PadLeft(inDate.Month, "0", 2) & _
                     PadLeft(inDate.Day, "0", 2) & _
                     PadLeft(inDate.Hour, "0", 2) & _
                     PadLeft(inDate.Minute, "0", 2) & _
                     PadLeft(inDate.Second, "0", 2) & _
                     PadLeft(inDate.Millisecond, "0", 3)
-
-        Return result
 
     End Function
 
@@ -96,21 +92,17 @@ Module Util
     ''' </summary>
     Public Function PadLeft(ByVal inStr As String, ByVal padChar As String, ByVal maxLen As Integer) As String
         Dim padding As String = ""
-        Dim result As String = ""
 
         ' An empty pad character would never end the loop below, so only the cut applies.
         If padChar = "" Then
-            result = Right(inStr, maxLen)
-            Return result
+            Return Right(inStr, maxLen)
         End If
 
         While padding.Length < maxLen
             padding = padChar & padding
         End While
 
-        result = Right(padding & inStr, maxLen)
-
-        Return result
+        Return Right(padding & inStr, maxLen)
 
     End Function
 

@@ -220,7 +220,7 @@ Public Class frmAutoCorrect
     ''' </summary>
     Private Sub ButtonReplace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonReplace.Click
         ' replace / skip
-        If Me.lastPosition >= 0 And Me.lastPosition < Me.TextBoxText.Text.ToString.Length Then
+        If Me.lastPosition >= 0 And Me.lastPosition < Me.TextBoxText.Text.Length Then
             ' for case sensitivity, do some quick corrections to upper/lower case based on the case of the first char of the string to replace
             Dim tmpStrRemoved As String = Me.TextBoxText.Text.Substring(Me.lastPosition, Me.acli.ToReplace.ToString.Length)
             Dim tmpStrReplacement As String = getReplacementString(tmpStrRemoved, Me.acli.ReplaceWith.ToString)

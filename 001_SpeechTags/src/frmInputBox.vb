@@ -160,11 +160,9 @@ Public Class frmInputBox
             Exit Sub
         End If
 
-        Dim temp As String
-        temp = Result.PhraseInfo.Properties.Item(0).Name
         ' Only a first property named "Type" is acted on, and only for CMDOK, CMDCANCEL or
         ' CMDENTER; anything else is ignored.
-        If temp = "Type" Then
+        If Result.PhraseInfo.Properties.Item(0).Name = "Type" Then
             Select Case Result.PhraseInfo.Properties.Item(0).Value
                 '-------------- COMMAND HANDLER ----------------
                 Case "CMDOK"

@@ -932,8 +932,6 @@ Partial Public Class frmMain
 
     Private Function nextDateColor() As Color
 
-        Dim col As Color = Color.Black
-
         ' The index is advanced before use, so starting from 0 the first color returned is
         ' dateColorSet(1). With three colors the indexes run 1, 2, 0, 1. dateColorSet must not be
         ' empty: with Length 0 the index resets to 0 and the lookup throws.
@@ -942,9 +940,7 @@ Partial Public Class frmMain
             dateColorIdx = 0
         End If
 
-        col = dateColorSet(dateColorIdx)
-
-        Return col
+        Return dateColorSet(dateColorIdx)
 
     End Function
 

@@ -1806,8 +1806,8 @@ Partial Class frmMain
         '
         'ImagePrintDocument1
         '
-        Me.ImagePrintDocument1.PrintOptions.FooterFont = CType(New System.Drawing.Font("Arial", 10), System.Drawing.Font)
-        Me.ImagePrintDocument1.PrintOptions.HeaderFont = CType(New System.Drawing.Font("Arial", 10), System.Drawing.Font)
+        Me.ImagePrintDocument1.PrintOptions.FooterFont = New System.Drawing.Font("Arial", 10)
+        Me.ImagePrintDocument1.PrintOptions.HeaderFont = New System.Drawing.Font("Arial", 10)
         Me.ImagePrintDocument1.PrintOptions.PlaceholderSize = New System.Drawing.Size(0, 0)
         Me.ImagePrintDocument1.Source = Nothing
         '

@@ -199,10 +199,9 @@ Partial Public Class frmMain
             rightClickNode = TreeView1.GetNodeAt(e.X, e.Y)
 
             If (Not rightClickNode Is Nothing) Then
-                Dim level As Integer = rightClickNode.Level
                 ' Level 0 is the root "Albums" node. Only its direct children, the album nodes,
                 ' are kept as right-click targets.
-                If (level <> 1) Then
+                If (rightClickNode.Level <> AlbumTreeNodeLevel) Then
                     rightClickNode = Nothing
                 End If
             End If
