@@ -363,7 +363,6 @@ Partial Public Class frmMain
 
 #End Region
 
-#Region "Catch-Up"
 
 
     Private Sub updateAutoChange()
@@ -639,7 +638,6 @@ Partial Public Class frmMain
 
     End Sub
 
-#End Region
 
 #Region "ImageRelatedToolStripMenuItem and its buttons events"
 
@@ -675,7 +673,7 @@ Partial Public Class frmMain
             currentItem.NewFileName = Me.FilenameTB.Text
         End If
     End Sub
-#End Region   'checked
+#End Region
 #Region "Confidence value tooltip"
 
     ''' <summary>
@@ -717,7 +715,7 @@ Partial Public Class frmMain
                                "Confidence = " & GetConfidenceString(Me.speechMinConfidence))
     End Sub
 
-#End Region 'checked
+#End Region
 #Region "CheckBox Filename/Caption changed"
     Private Sub CheckBoxFilename_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxFilename.CheckedChanged
 
@@ -755,7 +753,7 @@ Partial Public Class frmMain
             End If
         End If
     End Sub
-#End Region   'checked
+#End Region
 #Region "Reset Caption/Filename button"
     Private Sub ButtonResetFilename_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonResetFilename.Click
         ResetFilename()
@@ -799,7 +797,7 @@ Partial Public Class frmMain
     Private Sub ButtonResetFilename_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonResetFilename.MouseLeave
         Me.ToolTip1.SetToolTip(Me.ButtonResetFilename, "")
     End Sub
-#End Region   'checked
+#End Region
 #Region "TrackBarSpeechEnd Tooltip"
 
     Private Sub TrackBarSpeechEnd_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrackBarSpeechEnd.MouseEnter
@@ -813,5 +811,5 @@ Partial Public Class frmMain
                                "to ST that you have finished using speech to enter a caption.")
     End Sub
 
-#End Region   'checked
+#End Region
 End Class
