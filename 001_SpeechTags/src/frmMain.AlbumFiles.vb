@@ -804,7 +804,10 @@ Partial Public Class frmMain
 
             Dim itemToDispose As AlbumItem
             Dim removedItemFilename As String
+            Dim itemAlbum As Album
             itemToDispose = currentItem
+            ' The tree selects another node when the item's node goes, which may change currentAlbum.
+            itemAlbum = currentAlbum
             ' The path is kept apart from the item reference so the comparison below still works
             ' after the item has been removed.
             removedItemFilename = currentItem.FilePath
@@ -813,7 +816,7 @@ Partial Public Class frmMain
             ' Remove the item node in the album tree
             RemoveAlbumItemNodeIfExists(currentAlbum.Title, currentItem.FilePath)
 
-            If (currentAlbum.RemoveItemByFilePath(itemToDispose.FilePath)) Then
+            If (itemAlbum.RemoveItemByFilePath(itemToDispose.FilePath)) Then
                 ' Update thumbnails
                 UpdateThumbnails()
 

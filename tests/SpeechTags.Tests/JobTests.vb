@@ -190,6 +190,12 @@ Public Class JobTests
                  m.TreeView1.SelectedNode = Node(m, "a.jpg")
                  m.ToolStripButtonRemove.PerformClick()
                  Assert.Equal({"c.jpg", "b.jpg"}, Items(m))
+                 ' The album's last photo, with another album after it: the tree then selects that album.
+                 Type("New Album Name", "Other")
+                 m.NewAlbumToolStripMenuItemNewAlbum1.PerformClick()
+                 m.TreeView1.SelectedNode = Node(m, "b.jpg")
+                 m.ToolStripButtonRemove.PerformClick()
+                 Assert.Equal({"c.jpg"}, CType(CType(Priv(m, "GetAlbum", "Album 1"), Album).AlbumItems, ArrayList).Cast(Of AlbumItem).Select(Function(i) Path.GetFileName(i.FilePath)))
              End Sub)
     End Sub
 
