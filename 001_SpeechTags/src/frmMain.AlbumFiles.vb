@@ -815,6 +815,8 @@ Partial Public Class frmMain
 
             ' Remove the item node in the album tree
             RemoveAlbumItemNodeIfExists(currentAlbum.Title, currentItem.FilePath)
+            ' With no node after the item's, the tree selects none: the album's own node is selected.
+            If TreeView1.SelectedNode Is Nothing Then TreeView1.SelectedNode = TreeView1.Nodes(RootTreeNodeText).Nodes(itemAlbum.Title)
 
             If (itemAlbum.RemoveItemByFilePath(itemToDispose.FilePath)) Then
                 ' Update thumbnails

@@ -196,6 +196,13 @@ Public Class JobTests
                  m.TreeView1.SelectedNode = Node(m, "b.jpg")
                  m.ToolStripButtonRemove.PerformClick()
                  Assert.Equal({"c.jpg"}, CType(CType(Priv(m, "GetAlbum", "Album 1"), Album).AlbumItems, ArrayList).Cast(Of AlbumItem).Select(Function(i) Path.GetFileName(i.FilePath)))
+                 ' The only photo of the tree's last album: no node follows it in the tree.
+                 Drop(m, Photo(Path.Combine(dir, "d.jpg"), , day & "09:00:00"))
+                 m.TreeView1.SelectedNode = Node(m, "d.jpg")
+                 m.ToolStripButtonRemove.PerformClick()
+                 Assert.Empty(CType(Priv(m, "GetAlbum", "Other"), Album).AlbumItems)
+                 Assert.Null(m.PictureBox1.Image)
+                 Assert.Empty(m.ThumbnailListView1.Items)
              End Sub)
     End Sub
 
